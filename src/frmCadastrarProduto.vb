@@ -1100,13 +1100,13 @@ Public Class frmCadastrarProduto
             conn.Open()
 
             strSQL = "SELECT COUNT(*) FROM produto_img_manual WHERE TRIM(referencia)= " & cSQLString(txtReferencia.Text)
-            Using dr As IDataReader = getReader(conn, strSQL)
-                While dr.Read
-                    If mCInt(dr(0)) >= 5 Then
+            Using drTotal As IDataReader = getReader(conn, strSQL)
+                While drTotal.Read
+                    If mCInt(drTotal(0)) >= 5 Then
                         inserir = True
                     End If
                 End While
-                dr.Close()
+                drTotal.Close()
             End Using
 
             If inserir Then

@@ -188,9 +188,9 @@ Partial Public Class frmELDALOR2
     ''' the database attachments of this ELDALOR are replaced by the files in pastatemp &amp; idEldalor2.
     ''' </summary>
     Public Sub enviarImagens(ByVal pasta As String, ByVal _tipoConexao As String)
-        Dim pastaAtual As String = ftpFolderTmp
+        Dim pastaAtual As String = cFTP.ftpFolderTmp
         If pasta = "OFICIAL" Then
-            pastaAtual = ftpFolder
+            pastaAtual = cFTP.ftpFolder
         End If
 
         Dim pasta_nova As Boolean = False
@@ -200,8 +200,8 @@ Partial Public Class frmELDALOR2
             ' A failed MakeDirectory, including when the folder already exists, is ignored, so the
             ' listing and upload still run against the existing folder. pasta_nova is set only
             ' when creation succeeded.
-            Dim requestDir As FtpWebRequest = FtpWebRequest.Create(ftp & pastaAtual & idEldalor2)
-            requestDir.Credentials = New NetworkCredential(ftpLogin, ftpPass)
+            Dim requestDir As FtpWebRequest = FtpWebRequest.Create(cFTP.ftp & pastaAtual & idEldalor2)
+            requestDir.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
             requestDir.Method = WebRequestMethods.Ftp.MakeDirectory
             Dim responseDir As FtpWebResponse = requestDir.GetResponse
             pasta_nova = True
@@ -211,8 +211,8 @@ Partial Public Class frmELDALOR2
 
         Try
             Dim sub_dirs As New ArrayList()
-            Dim ftpListDir As FtpWebRequest = FtpWebRequest.Create(ftp & pastaAtual & idEldalor2 & "/")
-            ftpListDir.Credentials = New NetworkCredential(ftpLogin, ftpPass)
+            Dim ftpListDir As FtpWebRequest = FtpWebRequest.Create(cFTP.ftp & pastaAtual & idEldalor2 & "/")
+            ftpListDir.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
             ftpListDir.Method = WebRequestMethods.Ftp.ListDirectory
 
             Dim streamReader As New StreamReader(ftpListDir.GetResponse().GetResponseStream())
@@ -231,10 +231,10 @@ Partial Public Class frmELDALOR2
             For Each x In sub_dirs
                 ' Every name returned by ListDirectory is deleted, so the folder ends up holding
                 ' only the files uploaded below.
-                Dim ftpReq As FtpWebRequest = WebRequest.Create(ftp & pastaAtual & idEldalor2 & "/" & x)
+                Dim ftpReq As FtpWebRequest = WebRequest.Create(cFTP.ftp & pastaAtual & idEldalor2 & "/" & x)
 
                 ftpReq.Method = WebRequestMethods.Ftp.DeleteFile
-                ftpReq.Credentials = New NetworkCredential(ftpLogin, ftpPass)
+                ftpReq.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
                 If licensed_id = 102 Then 'tem proteção contra DDOS que não deixa fazer upload com conexão passiva
                     ftpReq.UsePassive = False
                 End If
@@ -243,7 +243,7 @@ Partial Public Class frmELDALOR2
 
             'publica novas imagens no ftp
             Dim n_imagens As Integer = 0
-            Dim di As New IO.DirectoryInfo(pastatemp & idEldalor2)
+            Dim di As New IO.DirectoryInfo(cFTP.pastatemp & idEldalor2)
             Dim aryFi As IO.FileInfo() = di.GetFiles()
             Dim fi As IO.FileInfo
             Using conELDALOR As NpgsqlConnection = ConexaoDB.GetConnection()
@@ -276,7 +276,7 @@ Partial Public Class frmELDALOR2
                     ' Each file is inserted into the database before it is uploaded. If an upload
                     ' throws, the rows for that file and the earlier ones stay, while the FTP
                     ' folder holds fewer files.
-                    My.Computer.Network.UploadFile(fi.FullName, ftp & pastaAtual & idEldalor2 & "/" & fi.Name, ftpLogin, ftpPass)
+                    My.Computer.Network.UploadFile(fi.FullName, cFTP.ftp & pastaAtual & idEldalor2 & "/" & fi.Name, cFTP.ftpLogin, cFTP.ftpPass)
 
                 Next
             End Using

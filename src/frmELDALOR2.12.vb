@@ -4,10 +4,6 @@ Imports Npgsql
 Partial Public Class frmELDALOR2
     Inherits System.Windows.Forms.Form
 
-    Public Property catId() As Integer
-    Public Property subId() As Integer
-    Private Property oldCategoryIndex() As Integer
-    Private Property oldSubCategoryIndex() As Integer
 
     ''' <summary>
     ''' When a SKU's colour cell is edited in phase 1, images in the temp folder named with

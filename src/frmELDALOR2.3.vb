@@ -6,12 +6,6 @@ Imports Aspose.Cells
 Partial Public Class frmELDALOR2
     Inherits System.Windows.Forms.Form
 
-    Private Property txtIdEldalor1 As Object
-    Public Property catId As Integer
-    Public Property subId As Integer
-    Private Property oldCategoryIndex As Integer
-    Private Property oldSubCategoryIndex As Integer
-    Private Property oldAdditionalInfComboFields As List(Of InformacaoAdicional)
 
     Private Sub frmELDALOR_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.AutoScroll = True

@@ -1,0 +1,5 @@
+' Placeholder until its issue writes this form.
+Public Class frmConsultaELDALOR2
+    Inherits System.Windows.Forms.Form
+    Public statusFiltro As String = ""
+End Class

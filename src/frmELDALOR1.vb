@@ -1,0 +1,6 @@
+' Placeholder until its issue writes this form.
+Public Class frmELDALOR1
+    Inherits System.Windows.Forms.Form
+    Public licensed_id As Int32
+    Public isEldalorNova As Boolean
+End Class

@@ -1,0 +1,5 @@
+' Placeholder until its issue writes this form.
+Public Class frmImportacaoEldalor
+    Inherits System.Windows.Forms.Form
+    Public licensed_id As Int32
+End Class

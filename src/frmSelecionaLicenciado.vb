@@ -1,0 +1,5 @@
+' Placeholder until its issue writes this form.
+Public Class frmSelecionaLicenciado
+    Inherits System.Windows.Forms.Form
+    Public eldalor As String = ""
+End Class

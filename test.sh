@@ -1,0 +1,19 @@
+#!/usr/bin/env bash
+# Builds everything and runs the tests under Mono and Xvfb.
+set -euo pipefail
+cd "$(dirname "$0")"
+bash scripts/services.sh
+dotnet build tests/ELDALOR.Tests.vbproj -nologo -v q
+export MONO_IOMAP=all
+out=$(mktemp)
+set +e
+xvfb-run -a -s "-screen 0 1600x1000x24" mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
+  tests/bin/Debug/net48/ELDALOR.Tests.dll -parallel none -noshadow 2>&1 | tee "$out"
+rc=${PIPESTATUS[0]}
+set -e
+line=$(grep -o "Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*" "$out" | tail -1)
+total=$(echo "$line" | sed -E 's/Total: ([0-9]+).*/\1/'); errors=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+).*/\1/')
+failed=$(echo "$line" | sed -E 's/.*Failed: ([0-9]+).*/\1/'); skipped=$(echo "$line" | sed -E 's/.*Skipped: ([0-9]+).*/\1/')
+if [ -z "$line" ]; then echo "no test summary"; exit 1; fi
+echo "$((total - failed - skipped)) passed, $((failed + errors)) failed, $skipped skipped"
+[ "$rc" -eq 0 ] && [ "$total" -gt 0 ]
