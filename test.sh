@@ -3,7 +3,11 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 bash scripts/services.sh
+db=${ELDALOR_TEST_DB:-eldalor_test}
+bash scripts/db.sh "$db" --fresh
 dotnet build tests/ELDALOR.Tests.vbproj -nologo -v q
+# The tests read src/App.config; they use their own database.
+sed -i "s/Database=eldalor;/Database=$db;/g" tests/bin/Debug/net48/ELDALOR.Tests.dll.config
 export MONO_IOMAP=all
 out=$(mktemp)
 set +e

@@ -3,10 +3,16 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 
-PKGS="mono-complete xvfb xauth"
+PKGS="mono-complete xvfb xauth postgresql"
 missing=""
 for p in $PKGS; do dpkg -s "$p" >/dev/null 2>&1 || missing="$missing $p"; done
 if [ -n "$missing" ]; then
   apt-get update -qq
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $missing >/dev/null
 fi
+
+# PostgreSQL on 127.0.0.1:5432, role eldalor (App.config's connection strings).
+service postgresql start >/dev/null
+until su postgres -c "pg_isready -q -h 127.0.0.1"; do sleep 1; done
+su postgres -c "psql -tAc \"SELECT 1 FROM pg_roles WHERE rolname='eldalor'\"" | grep -q 1 ||
+  su postgres -c "psql -qc \"CREATE ROLE eldalor LOGIN SUPERUSER PASSWORD 'eldalor'\""

@@ -5,19 +5,19 @@ Imports System.Windows.Forms
 
 
 Public Class CfgVtex
-    Public Property url As String = "https://store.example/"
-    Public Property appKey As String = "YOUR_VTEX_APP_KEY"
-    Public Property appToken As String = "YOUR_VTEX_APP_TOKEN"
+    Public Property url As String = ConfigurationManager.AppSettings("vtexUrl")
+    Public Property appKey As String = ConfigurationManager.AppSettings("vtexAppKey")
+    Public Property appToken As String = ConfigurationManager.AppSettings("vtexAppToken")
 End Class
 
 Public Class CfgFTP
-    Public Property ftp As String = "ftp://203.0.113.10"
+    Public Property ftp As String = ConfigurationManager.AppSettings("ftp")
     Public Property ftpFolder As String = "/galrovio/ELDALOR2/"
     Public Property ftpFolderTmp As String = "/galrovio/ELDALOR2Desenvolvimento/"
     Public Property ftpFolderLog As String = "/galrovio/ELDALOR2LogImagens/"
     Public Property ftpFolderOficial As String = "/galrovio/"
-    Public Property ftpLogin As String = "ftpuser"
-    Public Property ftpPass As String = "YOUR_FTP_PASSWORD"
+    Public Property ftpLogin As String = ConfigurationManager.AppSettings("ftpLogin")
+    Public Property ftpPass As String = ConfigurationManager.AppSettings("ftpPass")
 
     Public Property pastatemp As String = System.IO.Path.GetTempPath()
     Public Property caminhoPadrao As String = "C:\Galrovio\Eldalor2\"
@@ -28,7 +28,7 @@ Public Class CfgFTP
     Public Property caminhoImagensEldalorCfg As String = caminhoPadrao
 
 
-    Public Property urlImagens As String = "https://images.example/"
+    Public Property urlImagens As String = ConfigurationManager.AppSettings("urlImagens")
 End Class
 
 
@@ -41,7 +41,7 @@ Public Class ConexaoDB
 
         Dim conexao As New NpgsqlConnection()
 
-        conexao.ConnectionString = "User ID=master;Password=YOUR_DB_PASSWORD;Host=db.example;Port=5432;Database=sim-master;Timeout=1024;"
+        conexao.ConnectionString = ConfigurationManager.ConnectionStrings("ELDALOR").ToString()
 
         Return conexao
     End Function
@@ -51,7 +51,7 @@ Public Class ConexaoDB
         Dim conexao As New FirebirdSql.Data.FirebirdClient.FbConnection()
 
         ' With pooling off, every Open makes a new server connection.
-        conexao.ConnectionString = "User=SYSDBA;Password=YOUR_DB_PASSWORD;Database=erp.example/30052:C:\SYS\Base\Millenium\MILLENNIUM;DataSource=erp.example;Port=30052;Dialect=3;Charset=WIN1252;pooling=false;encoding=WIN1252"
+        conexao.ConnectionString = ConfigurationManager.ConnectionStrings("MILLENNIUM_FRANQUIAS").ToString()
 
         Return conexao
     End Function
@@ -60,7 +60,7 @@ Public Class ConexaoDB
 
         Dim conexao As New FirebirdSql.Data.FirebirdClient.FbConnection()
 
-        conexao.ConnectionString = "User=SYSDBA;Password=YOUR_DB_PASSWORD;Database=192.168.0.48/3050:C:\sys\base\MILLENIUM;DataSource=localhost;Port=3050;Dialect=3"
+        conexao.ConnectionString = ConfigurationManager.ConnectionStrings("MILLENNIUM_FINANCEIRO").ToString()
 
         Return conexao
     End Function

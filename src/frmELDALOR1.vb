@@ -3,4 +3,5 @@ Public Class frmELDALOR1
     Inherits System.Windows.Forms.Form
     Public licensed_id As Int32
     Public isEldalorNova As Boolean
+    Public usuarioLogadoID As Int32
 End Class

@@ -22,8 +22,15 @@ Partial Class frmMenu
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmMenu))
+        Me.tmrRefresh = New System.Windows.Forms.Timer(Me.components)
         Me.SuspendLayout()
+        '
+        'tmrRefresh
+        '
+        Me.tmrRefresh.Enabled = True
+        Me.tmrRefresh.Interval = 60000
         '
         'frmMenu
         '
@@ -41,4 +48,6 @@ Partial Class frmMenu
         Me.ResumeLayout(False)
 
     End Sub
+
+    Friend WithEvents tmrRefresh As System.Windows.Forms.Timer
 End Class

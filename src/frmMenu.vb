@@ -151,6 +151,7 @@ Public Class frmMenu
         ' Must run before any count query or tile. It fills listaLicenciados, which every IN (...)
         ' filter and every "exactly one licensed" check depends on.
         getLicenciados()
+        geraContadores()
         montaRefresh(strOn)
         MontaVersao()
 
@@ -228,6 +229,10 @@ Public Class frmMenu
                 End If
             End If
         Next
+    End Sub
+
+    Private Sub tmrRefresh_Tick(sender As Object, e As EventArgs) Handles tmrRefresh.Tick
+        autoRefresh()
     End Sub
 
     Public Sub MontaVersao()
@@ -863,7 +868,7 @@ Public Class frmMenu
             .BackColor = Color.Transparent
             .ForeColor = Color.White
             .Font = New Font("Trebuchet MS", 12, FontStyle.Bold)
-            .Text = "Em análise: " & contaEmAprovacao
+            .Text = "Em análise: " & contaEmAnalise
             .AutoSize = True
         End With
         AddHandler contaAnalise.Click, AddressOf Me.abreConsultaEmAnalise
@@ -1125,8 +1130,9 @@ Public Class frmMenu
             .TextAlign = ContentAlignment.MiddleCenter
             .AutoSize = False
             .Size = New Size(pnlAddEldalor.Width, alturaLabelQtde)
-            .Font = New Font("Trebuchtet MS", IIf(contaNotasProdutoNaoCadastrado > 999, 28, tamanhoFonteQtde), FontStyle.Bold)
+            .Font = New Font("Trebuchtet MS", IIf(contaPedidosProdutoNaoCadastrado > 999, 28, tamanhoFonteQtde), FontStyle.Bold)
             .ForeColor = Color.White
+            .Text = contaPedidosProdutoNaoCadastrado
         End With
         pnlAddEldalor.Controls.Add(lblProdutosSemCadastro)
         AddHandler pnlAddEldalor.Click, AddressOf Me.abrePedidosProdutosNaoCadastrados
@@ -1162,6 +1168,7 @@ Public Class frmMenu
             ' digits more room in the 120-pixel tile.
             .Font = New Font("Trebuchtet MS", IIf(contaNotasProdutoNaoCadastrado > 999, 28, tamanhoFonteQtde), FontStyle.Bold)
             .ForeColor = Color.White
+            .Text = contaNotasProdutoNaoCadastrado
         End With
         pnlAddEldalor.Controls.Add(lblProdutosSemCadastro)
         AddHandler pnlAddEldalor.Click, AddressOf Me.abreNotasProdutosNaoCadastrados
@@ -1625,6 +1632,7 @@ Public Class frmMenu
     ''' exactly one. It also loads the user name and the largest eldalor_tempo values across those ids.
     ''' </summary>
     Public Sub getLicenciados()
+        listaLicenciados.Clear()
         strSQL = "SELECT licensed_id FROM user_licensed WHERE user_id=" & strUsuarioLogadoID
 
         Using c As NpgsqlConnection = ConexaoDB.GetConnection()
@@ -1683,6 +1691,7 @@ Public Class frmMenu
 
         If frmELDALOR2.licensed_id > 0 Then
             frmELDALOR2.isEldalorNova = True
+            frmELDALOR2.usuarioLogadoID = strUsuarioLogadoID
             Call frmELDALOR2.Show()
         End If
     End Sub
@@ -1701,6 +1710,7 @@ Public Class frmMenu
 
         If frmELDALOR1.licensed_id > 0 Then
             frmELDALOR1.isEldalorNova = True
+            frmELDALOR1.usuarioLogadoID = strUsuarioLogadoID
             Call frmELDALOR1.Show()
         End If
     End Sub

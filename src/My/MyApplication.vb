@@ -1,0 +1,15 @@
+Namespace My
+
+    Partial Friend Class MyApplication
+
+        ''' <summary>
+        ''' The login comes before frmMenu; Cancel ends the program.
+        ''' </summary>
+        Private Sub MyApplication_Startup(sender As Object, e As ApplicationServices.StartupEventArgs) Handles Me.Startup
+            If frmLogin.ShowDialog() <> DialogResult.OK Then
+                e.Cancel = True
+            End If
+        End Sub
+
+    End Class
+End Namespace
