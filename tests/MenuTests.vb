@@ -2,7 +2,7 @@
 Public Class MenuTests
 
     ''' <summary>The count shown in the tile whose caption is given (or the footer label that starts with it).</summary>
-    Private Function Contagem(menu As frmMenu, legenda As String) As String
+    Friend Shared Function Contagem(menu As frmMenu, legenda As String) As String
         For Each c As Control In menu.Controls
             For Each l As Control In c.Controls
                 If l.Text = legenda Then
