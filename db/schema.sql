@@ -882,6 +882,14 @@ VALUES (1, 'Administrador', 'admin@eldalor.local', md5('eldalor'));
 INSERT INTO user_licensed (user_id, licensed_id) VALUES (1, 1);
 INSERT INTO users_profile (users_id, profiles_id) VALUES (1, 1);
 
+-- A second licensee, and a user of both (gerente@eldalor.local / eldalor): frmMenu asks this user
+-- which licensee a new sheet or import is for (frmSelecionaLicenciado).
+INSERT INTO licensed (id, name, type_eldalor) VALUES (2, 'Licenciado Filial', 'PADRAO');
+INSERT INTO users (id, name, email, password)
+VALUES (2, 'Gerente', 'gerente@eldalor.local', md5('eldalor'));
+INSERT INTO user_licensed (user_id, licensed_id) VALUES (2, 1), (2, 2);
+INSERT INTO users_profile (users_id, profiles_id) VALUES (2, 1);
+
 -- Catalogue
 INSERT INTO category (id, name, active) VALUES
     (1, 'VESTUARIO', true),

@@ -4,4 +4,5 @@ Public Class frmELDALOR1
     Public licensed_id As Int32
     Public isEldalorNova As Boolean
     Public usuarioLogadoID As Int32
+    Public idEldalor1 As Int32
 End Class

@@ -51,14 +51,20 @@ Public Class frmLogAlteracoesEldalor
         ftpReq.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
         ftpReq.Method = WebRequestMethods.Ftp.ListDirectory
 
-        Dim streamList As StreamReader = New StreamReader(ftpReq.GetResponse.GetResponseStream())
-        Dim fName As String = streamList.ReadLine
         Dim listFiles As New ArrayList()
+        ' Without the file server the revisions already loaded stay on screen, with no images.
+        Try
+            Dim streamList As StreamReader = New StreamReader(ftpReq.GetResponse.GetResponseStream())
+            Dim fName As String = streamList.ReadLine
 
-        While Not fName Is Nothing
-            listFiles.Add(fName)
-            fName = streamList.ReadLine
-        End While
+            While Not fName Is Nothing
+                listFiles.Add(fName)
+                fName = streamList.ReadLine
+            End While
+        Catch ex As Exception
+            MsgBox("Não foi possível carregar o histórico de imagens." & vbCrLf & vbCrLf & ex.Message)
+            Exit Sub
+        End Try
 
         Dim id As Integer = 1
 
