@@ -19,6 +19,10 @@ Public Class ELDALOR
     Public Property collection_id As Integer
     Public Property department_id As Integer
     Public Property measureunit_id As Integer
+    Public Property funcionalidade_id As Integer
+    Public Property division_id As Integer
+    Public Property linha_id As Integer
+    Public Property garantia_id As Integer
     Public Property fase As Integer
     Public Property ncm As String
     Public Property unidade_medida As String

@@ -408,6 +408,15 @@ Module GalrovioMod
         Return indices
     End Function
 
+    ''' <summary>
+    ''' The text of a cell in a column found by getIndices, trimmed and cleaned; "" when the column
+    ''' is missing (-1).
+    ''' </summary>
+    Public Function getValorIndice(ws As Worksheet, linha As Integer, coluna As Integer) As String
+        If coluna = -1 Then Return ""
+        Return Trim(CleanChr(ws.Cells(linha, coluna).Value & ""))
+    End Function
+
     Public Sub exportarExcel(dtgDados As DataGridView) ''OBSOLETO
         Dim oExcel As Excel.Application
         Dim oBook As Excel.Workbook

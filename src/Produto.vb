@@ -41,4 +41,11 @@ Public Class Produto
     Public Property infComplementar7 As String
     Public Property infComplementar8 As String
 
+    ' Headers ALTURA, LARGURA, COMPRIMENTO, PESO and ORIGEM of declaraIndices.
+    Public Property altura As String
+    Public Property largura As String
+    Public Property comprimento As String
+    Public Property peso As String
+    Public Property origem As String
+
 End Class

@@ -125,6 +125,14 @@ Namespace Aspose.Cells
         Public Sub SetColumnWidth(column As Integer, width As Double)
             ws.Column(column + 1).Width = width
         End Sub
+
+        ''' <summary>Index of the last row holding data (0-based); -1 on an empty sheet.</summary>
+        Public ReadOnly Property MaxDataRow As Integer
+            Get
+                Dim ultima = ws.LastRowUsed()
+                Return If(ultima Is Nothing, -1, ultima.RowNumber() - 1)
+            End Get
+        End Property
     End Class
 
     Public Class Cell
