@@ -1792,7 +1792,7 @@ Public Class frmMenu
     ''' open.
     ''' </summary>
     Private Sub frmMenu_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        Application.Exit()
+        If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
     End Sub
 
 End Class
