@@ -406,6 +406,9 @@ CREATE TABLE product (
     galroviocode                text,
     ipialiquot                  numeric(7,2),
     releasemkt                  text,
+    data_cadastro               timestamp DEFAULT now(),  -- (guess) frmProdutos -> frmCadastrarProduto.dataCadastro
+    data_entrega                date,         -- (guess) frmCadastrarProduto.dataEntrega
+    data_lancamento             date,         -- (guess) frmCadastrarProduto.dataLancamento
     integradoftpomni            boolean NOT NULL DEFAULT false,
     integradomillfranquia       boolean NOT NULL DEFAULT false,
     integradomillfinanceiro     boolean NOT NULL DEFAULT false,

@@ -487,7 +487,7 @@ Module GalrovioMod
         Dim NomeArquivo As String
 
         CaminhoArquivo = Application.StartupPath & "\"
-        NomeArquivo = "ExportacaoSIM.xlsx"
+        NomeArquivo = "ExportacaoSIM"
 
 
         Dim wb As New Aspose.Cells.Workbook()

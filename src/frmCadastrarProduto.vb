@@ -172,6 +172,7 @@ Public Class frmCadastrarProduto
                     strSQL &= "ON s.id=p.size_id" & vbCrLf
                     ' Rows are sorted by colour description, then by size name.
                     strSQL &= "WHERE Trim(p.reference)=" & cSQLString(txtReferencia.Text) & vbCrLf
+                    strSQL &= "AND p.licensed_id=" & licensed_id & vbCrLf
                     strSQL &= "ORDER BY c.description, s.name" & vbCrLf
 
                     dr = getReader(conn, strSQL)
@@ -645,6 +646,8 @@ Public Class frmCadastrarProduto
                         ' the user gets the error message below.
                         Dim img As Image = Image.FromStream(stream)
 
+                        ' Under Mono the Desktop folder may not exist yet.
+                        Directory.CreateDirectory(My.Computer.FileSystem.SpecialDirectories.Desktop)
 
                         img.Save(My.Computer.FileSystem.SpecialDirectories.Desktop & "\" & dtgAnexos("nomeArquivo", e.RowIndex).Value)
 
@@ -1060,6 +1063,7 @@ Public Class frmCadastrarProduto
 
 
         Dim url As String = My.Computer.FileSystem.SpecialDirectories.Desktop & "\Produtos.xlsx"
+        Directory.CreateDirectory(My.Computer.FileSystem.SpecialDirectories.Desktop)
 
         WB.Save(url, SaveFormat.Xlsx)
 

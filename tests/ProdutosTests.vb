@@ -1,0 +1,164 @@
+Imports System.IO
+Imports System.Reflection
+Imports ClosedXML.Excel
+
+''' <summary>The products forms that frmMenu opens: frmProdutos (with frmCadastrarProduto), frmProdutoSemCadastro and frmCatalogo.</summary>
+Public Class ProdutosTests
+
+    Private Sub Chamar(f As Form, handler As String, ParamArray args() As Object)
+        f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
+    End Sub
+
+    Private Function Coluna(dtg As DataGridView, nome As String, Optional soVisiveis As Boolean = False) As String()
+        Return dtg.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow AndAlso (r.Visible OrElse Not soVisiveis)).Select(Function(r) CStr(r.Cells(nome).Value & "")).ToArray()
+    End Function
+
+    ''' <summary>The menu's default instance logged in as user 1 (licensee 1; with licensee 2 too when given).</summary>
+    Private Function Menu(Optional licenciado2 As Boolean = False) As frmMenu
+        Executar("DELETE FROM user_licensed WHERE user_id=1 AND licensed_id<>1")
+        Executar("INSERT INTO licensed (id, name) VALUES (2, 'Outro Licenciado') ON CONFLICT (id) DO NOTHING")
+        If licenciado2 Then Executar("INSERT INTO user_licensed (user_id, licensed_id) VALUES (1, 2)")
+        Dim m = Padrao(Of frmMenu)()
+        m.strUsuarioLogadoID = 1
+        m.getLicenciados()
+        Return m
+    End Function
+
+    Private Sub Produtos()
+        Executar("DELETE FROM product")
+        Executar("INSERT INTO product (licensed_id, reference, description, ean, color_id, size_id, data_entrega) VALUES " &
+                 "(1,'CAM01','CAMISETA BASICA','7890000000011',1,1,'2025-03-10'), (1,'CAM01','CAMISETA BASICA','7890000000012',2,2,'2025-03-10'), " &
+                 "(1,'BON01','BONE','7890000000013',1,5,NULL), (2,'CAM01','OUTRA','7890000000014',3,3,NULL), (2,'MOC01','MOCHILA','7890000000015',1,5,NULL)")
+    End Sub
+
+    ''' <summary>Opens CAM01 of licensee 1 from the product list, as a double click does.</summary>
+    Private Function AbrirCam01(f As frmProdutos) As frmCadastrarProduto
+        Chamar(f, "dtgDados_CellDoubleClick", f.dtgDados, New DataGridViewCellEventArgs(0, Array.IndexOf(Coluna(f.dtgDados, "cReferencia"), "CAM01")))
+        Return Padrao(Of frmCadastrarProduto)()
+    End Function
+
+    <Fact>
+    Public Sub ListaProdutosDosLicenciadosPesquisaExportaEAbreComSkus()
+        Produtos()
+        Using caixas As New Caixas()
+            Menu().abreConsultaProdutos()
+            Dim f = Padrao(Of frmProdutos)()
+            Try
+                Assert.Equal({"BON01", "CAM01"}, Coluna(f.dtgDados, "cReferencia"))
+
+                f.txtPesquisa.Text = "camis"
+                Assert.Equal({"CAM01"}, Coluna(f.dtgDados, "cReferencia", True))
+                f.txtPesquisa.Text = ""
+
+                Dim arquivo = Path.Combine(Application.StartupPath, "ExportacaoSIM.xlsx")
+                File.Delete(arquivo)
+                f.btnExportar.PerformClick()
+                Using wb As New XLWorkbook(arquivo)
+                    Assert.Equal("Referência", wb.Worksheet(1).Cell(1, 2).GetString())
+                    Assert.Equal("BON01", wb.Worksheet(1).Cell(2, 2).GetString())
+                End Using
+
+                ' Licensee 2's CAM01 SKU (EAN ...014) is not one of licensee 1's.
+                Using cp = AbrirCam01(f)
+                    Assert.Equal("CAMISETA BASICA", cp.txtDescricao.Text)
+                    Assert.Equal("10/03/2025", cp.txtDataEntrega.Text)
+                    Assert.Equal(Today.ToString("dd/MM/yyyy"), cp.txtDataCadastro.Text)
+                    Assert.Equal({"7890000000011", "7890000000012"}, Coluna(cp.dtgGrade, "ean").OrderBy(Function(x) x).ToArray())
+                End Using
+                Assert.DoesNotContain(caixas.Textos, Function(t) t.Contains("não pertencem"))
+            Finally
+                f.Dispose()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExportarGravaPlanilhaDeUmaFolhaComOProduto()
+        Produtos()
+        Menu().abreConsultaProdutos()
+        Dim f = Padrao(Of frmProdutos)()
+        Dim arquivo = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), "Produtos.xlsx")
+        If File.Exists(arquivo) Then File.Delete(arquivo)
+        Try
+            Using cp = AbrirCam01(f)
+                Try
+                    cp.btnExportar.PerformClick()
+                Catch ex As ComponentModel.Win32Exception
+                    ' Process.Start finds no program here to open the .xlsx; it is written before that.
+                End Try
+            End Using
+            Using wb As New XLWorkbook(arquivo)
+                Assert.Equal(1, wb.Worksheets.Count)
+                Dim ws = wb.Worksheet(1)
+                Assert.Equal({"Licenciado Padrão", "CAM01", "CAMISETA BASICA"}, {ws.Cell(2, 1).GetString(), ws.Cell(2, 2).GetString(), ws.Cell(2, 4).GetString()})
+                Assert.Equal({"7890000000011", "7890000000012"}, {ws.Cell(2, 17).GetString(), ws.Cell(3, 17).GetString()}.OrderBy(Function(x) x).ToArray())
+                Assert.True(ws.Cell(4, 2).IsEmpty())
+            End Using
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PedidosENotasListamOsEansSemCadastroNaJanelaDoMenu()
+        Executar("DELETE FROM product; DELETE FROM order_item; DELETE FROM invoice_item")
+        Executar("INSERT INTO product (licensed_id, reference, ean) VALUES (1,'REF1','7890000000001')")
+        Executar("INSERT INTO order_item (order_id, licensed_id, cnpj, codigo, emissiondate, producteanonclient) VALUES " &
+                 "(10,1,'11222333000181','P10',current_date,'7890000000001'), (10,1,'11222333000181','P10',current_date,'7891111111111'), " &
+                 "(11,1,'11222333000181','P11',current_date-30,'7891111111111'), (12,1,'11222333000181','P12',current_date-730,'7892222222222'), " &
+                 "(13,2,'11222333000181','P13',current_date,'7893333333333')")
+        Executar("INSERT INTO invoice_item (invoice_id, licensed_id, cnpj, numero, date, producteanonclient) VALUES " &
+                 "(20,1,'11222333000181','NF20',current_date,'7894444444444'), (20,1,'11222333000181','NF20',current_date,'7890000000001'), " &
+                 "(21,2,'11222333000181','NF21',current_date,'7895555555555')")
+        Dim m = Menu()
+        Try
+            m.abrePedidosProdutosNaoCadastrados()
+            Using f = Padrao(Of frmProdutoSemCadastro)()
+                Assert.Equal({"7891111111111", "7892222222222"}, Coluna(f.dtgEans, "cEan"))
+                f.dtgEans.CurrentCell = f.dtgEans(0, 0)
+                Assert.Equal({"P11", "P10"}, Coluna(f.dtgDocumentos, "cNumero"))
+                Assert.Equal("11.222.333/0001-81", f.dtgDocumentos("cCnpj", 0).Value)
+            End Using
+
+            m.abreNotasProdutosNaoCadastrados()
+            Using f = Padrao(Of frmProdutoSemCadastro)()
+                Assert.Equal({"7894444444444"}, Coluna(f.dtgEans, "cEan"))
+            End Using
+
+            ' Several licensees: only the last 3 months, as the dashboard counts.
+            Menu(True).abrePedidosProdutosNaoCadastrados()
+            Using f = Padrao(Of frmProdutoSemCadastro)()
+                Assert.Equal({"7891111111111", "7893333333333"}, Coluna(f.dtgEans, "cEan"))
+            End Using
+        Finally
+            Menu()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CatalogoListaAsFichasFinalizadasComCapa()
+        Executar("DELETE FROM sim_fpa02_anexos; DELETE FROM sim_fpa02_produto; DELETE FROM sim_ficha_analise_produto_02")
+        Executar("INSERT INTO sim_ficha_analise_produto_02 (id, licensed_id, fase, status, referencia, descricao, category_id, preco_sell_out) VALUES " &
+                 "(901,1,4,2,'CAM01','CAMISETA',1,59.9), (902,1,4,2,'BON01','BONE',2,NULL), (903,1,3,1,'MOC01','MOCHILA',2,NULL), (904,2,4,2,'TEN01','TENIS',3,NULL)")
+        Executar("INSERT INTO sim_fpa02_produto (ficha02_id, referencia, ean, color_id, size_id) VALUES " &
+                 "(901,'CAM01','7890000000011',1,1), (901,'CAM01','7890000000012',2,1), (901,'CAM01','7890000000013',2,2)")
+        For Each largura In {3, 5}
+            Using bmp As New System.Drawing.Bitmap(largura, 2), ms As New MemoryStream()
+                bmp.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+                Executar("INSERT INTO sim_fpa02_anexos (fpa02_id, nomearquivo, tipo, anexo) VALUES (901, 'CAM01_PRETO_1.JPG', 'jpg', @p0)", ms.ToArray())
+            End Using
+        Next
+
+        Using caixas As New Caixas()
+            caixas.FecharForms.Add("frmCatalogo")
+            Menu().abreCatalogo()
+        End Using
+        Using f = Padrao(Of frmCatalogo)()
+            Assert.Equal({"BON01", "CAM01"}, Coluna(f.dtgCatalogo, "cReferencia"))
+            Dim capas = f.dtgCatalogo.Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.Cells("cCapa").Value, System.Drawing.Image).Width).ToArray()
+            Assert.Equal({16, 3}, capas) ' Sem_Imagem is 16 pixels wide
+            Assert.Equal({"VESTUARIO", "PRETO, BRANCO", "P, M", 59.9.ToString("N2")}, {"cCategoria", "cCores", "cTamanhos", "cPreco"}.Select(Function(c) f.dtgCatalogo(c, 1).Value & "").ToArray())
+            Assert.Equal(3, Split(f.dtgCatalogo("cEans", 1).Value, vbCrLf).Length)
+        End Using
+    End Sub
+End Class
