@@ -1009,6 +1009,54 @@ INSERT INTO cfg_relatorios_emails (relatorio, email_de, emails_para) VALUES
     ('ELDALOR ENVIADA PARA APROVACAO', 'eldalor@localhost', 'analise@localhost'),
     ('ELDALOR APROVADA COB',           'eldalor@localhost', 'analise@localhost');
 
+-- Products of licensee 1 (frmProdutos, frmCadastrarProduto), client orders and invoices carrying
+-- EANs that no product has (frmProdutoSemCadastro), and finalised ELDALOR 2 sheets (frmCatalogo):
+-- CAM01's has one image (its catalogue cover and its attachment in frmCadastrarProduto), BON01's none.
+INSERT INTO product (licensed_id, reference, description, ean, color_id, size_id, category_id, subcategory_id,
+                     type_id, department_id, collection_id, measureunit_id, ncm, ipialiquot,
+                     data_entrega, data_lancamento) VALUES
+    (1, 'CAM01', 'CAMISETA BASICA', '7890000000011', 1, 1, 1, 1, 1, 3, 1, 1, '61091000', 0, '2025-03-10', '2025-04-01'),
+    (1, 'CAM01', 'CAMISETA BASICA', '7890000000012', 2, 2, 1, 1, 1, 3, 1, 1, '61091000', 0, '2025-03-10', '2025-04-01'),
+    (1, 'BON01', 'BONE ABA CURVA', '7890000000021', 1, 5, 2, 3, 4, 3, 2, 1, '65050090', 0, NULL, NULL);
+
+INSERT INTO order_item (order_id, licensed_id, cnpj, codigo, emissiondate, producteanonclient) VALUES
+    (1, 1, '11222333000181', '1001', current_date, '7890000000011'),
+    (1, 1, '11222333000181', '1001', current_date, '7899999000017'),
+    (2, 1, '44555666000120', '1002', current_date - 20, '7899999000017'),
+    (2, 1, '44555666000120', '1002', current_date - 20, '7899999000024');
+
+INSERT INTO invoice_item (invoice_id, licensed_id, cnpj, numero, date, producteanonclient) VALUES
+    (1, 1, '11222333000181', '5001', current_date, '7890000000012'),
+    (1, 1, '11222333000181', '5001', current_date, '7899999000031');
+
+INSERT INTO sim_ficha_analise_produto_02 (licensed_id, fase, status, data_envio_analise, referencia, descricao,
+                                          category_id, subcategory_id, type_id, department_id, collection_id,
+                                          measureunit_id, ncm, ipi, preco_sell_in, preco_sell_out,
+                                          data_desenvolvimento, data_lancamento) VALUES
+    (1, 4, 2, now(), 'CAM01', 'CAMISETA BASICA', 1, 1, 1, 3, 1, 1, '61091000', 0, 29.90, 59.90, '2025-01-15', '2025-04-01'),
+    (1, 4, 2, now(), 'BON01', 'BONE ABA CURVA', 2, 3, 4, 3, 2, 1, '65050090', 0, 19.90, 39.90, '2025-01-20', NULL);
+
+INSERT INTO sim_fpa02_produto (ficha02_id, referencia, descricao, ean, color_id, size_id)
+SELECT f.id, f.referencia, f.descricao, v.ean, v.color_id, v.size_id
+  FROM sim_ficha_analise_produto_02 f
+  JOIN (VALUES ('CAM01', '7890000000011', 1, 1), ('CAM01', '7890000000012', 2, 2),
+               ('BON01', '7890000000021', 1, 5)) v(referencia, ean, color_id, size_id) ON v.referencia = f.referencia
+ WHERE f.fase = 4;
+
+INSERT INTO sim_fpa02_anexos (fpa02_id, nomearquivo, tipo, anexo)
+SELECT id, 'CAM01_PRETO_1.JPG', 'JPG',
+       decode('ffd8ffe000104a46494600010100000100010000ffdb0043000d090a0b0a080d0b0a0b0e0e0d0f13201513121213271c'
+       || '1e17202e2931302e292d2c333a4a3e333646372c2d405741464c4e525352323e5a615a50604a51524fffdb0043010e0e'
+       || '0e131113261515264f352d354f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f4f'
+       || '4f4f4f4f4f4f4f4f4f4f4f4f4f4fffc00011080030004003012200021101031101ffc400180001010101010000000000'
+       || '0000000000000006030407ffc4002810000101050704030000000000000000000001020304111605536592a3d2e21235'
+       || '73b2131431ffc40017010003010000000000000000000000000000030501ffc4001a1101000301010100000000000000'
+       || '00000000010213513121ffda000c03010002110311003f00c400544c015546e21a3c851b8868f215b53a6637e2541554'
+       || '6e21a3c851b8868f20da9d18df89506b14e7eb45be71d5d5f13c698ea94a72594cc869600003d50004b5300001e6b6af'
+       || '768cf3b7eca729d56af768cf3b7eca7294ebe426dbd90006b16b5759f7315959dc2aeb3ee62b2b3b88a0270a1dbdd6b5'
+       || '759f7315959dc2aeb3ee62b2b3b88a018506f76d1af99888e887ec22a32f1eb4da22fec95554c401d1f0997fffd9', 'hex')
+  FROM sim_ficha_analise_produto_02 WHERE referencia = 'CAM01' AND fase = 4;
+
 -- Identity columns do not advance on explicit ids: move them past the seeded rows.
 DO $$
 DECLARE

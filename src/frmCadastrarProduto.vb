@@ -247,9 +247,8 @@ Public Class frmCadastrarProduto
 
             strSQL = "SELECT ane.nomearquivo, ane.tipo, ane.anexo, ane.id " & vbCrLf
             strSQL &= "FROM sim_fpa02_produto pro" & vbCrLf
-            strSQL &= "LEFT JOIN sim_fpa02_anexos ane" & vbCrLf
-            ' Because of the LEFT JOIN, a fase 4 sheet without attachments still yields one row,
-            ' with an empty name and extension.
+            strSQL &= "JOIN sim_fpa02_anexos ane" & vbCrLf
+            ' An inner join: a fase 4 sheet without attachments yields no row.
             strSQL &= "ON pro.ficha02_id=ane.fpa02_id" & vbCrLf
             strSQL &= "WHERE TRIM(pro.referencia)=" & cSQLString(reference) & vbCrLf
             strSQL &= "AND (SELECT fase FROM sim_ficha_analise_produto_02 WHERE id=pro.ficha02_id)=4" & vbCrLf
@@ -646,10 +645,11 @@ Public Class frmCadastrarProduto
                         ' the user gets the error message below.
                         Dim img As Image = Image.FromStream(stream)
 
-                        ' Under Mono the Desktop folder may not exist yet.
+                        ' Under Mono the Desktop folder may not exist yet, and Image.Save (native GDI+)
+                        ' takes no "\" as a folder separator.
                         Directory.CreateDirectory(My.Computer.FileSystem.SpecialDirectories.Desktop)
 
-                        img.Save(My.Computer.FileSystem.SpecialDirectories.Desktop & "\" & dtgAnexos("nomeArquivo", e.RowIndex).Value)
+                        img.Save(Path.Combine(My.Computer.FileSystem.SpecialDirectories.Desktop, dtgAnexos("nomeArquivo", e.RowIndex).Value))
 
                     Catch ex As Exception
                         MsgBox("Erro ao baixar arquivo." & vbCrLf & vbCrLf & ex.Message)
@@ -1069,7 +1069,12 @@ Public Class frmCadastrarProduto
 
         removePlanilha(url)
 
-        Process.Start(url)
+        ' As in exportarExcelAspose: where no program opens the file, say so instead of failing.
+        Try
+            Process.Start(url)
+        Catch ex As Exception
+            MsgBox("Erro ao abrir o arquivo do excel." & vbNewLine & vbNewLine & ex.Message, MsgBoxStyle.Critical, "Erro ao gerar arquivo")
+        End Try
 
     End Sub
     Public Sub pendenteOmnichannel()

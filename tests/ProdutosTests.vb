@@ -80,12 +80,8 @@ Public Class ProdutosTests
         Dim arquivo = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), "Produtos.xlsx")
         If File.Exists(arquivo) Then File.Delete(arquivo)
         Try
-            Using cp = AbrirCam01(f)
-                Try
-                    cp.btnExportar.PerformClick()
-                Catch ex As ComponentModel.Win32Exception
-                    ' Process.Start finds no program here to open the .xlsx; it is written before that.
-                End Try
+            Using cp = AbrirCam01(f), caixas As New Caixas()
+                cp.btnExportar.PerformClick()
             End Using
             Using wb As New XLWorkbook(arquivo)
                 Assert.Equal(1, wb.Worksheets.Count)
@@ -93,6 +89,39 @@ Public Class ProdutosTests
                 Assert.Equal({"Licenciado Padrão", "CAM01", "CAMISETA BASICA"}, {ws.Cell(2, 1).GetString(), ws.Cell(2, 2).GetString(), ws.Cell(2, 4).GetString()})
                 Assert.Equal({"7890000000011", "7890000000012"}, {ws.Cell(2, 17).GetString(), ws.Cell(3, 17).GetString()}.OrderBy(Function(x) x).ToArray())
                 Assert.True(ws.Cell(4, 2).IsEmpty())
+            End Using
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnexosDaFichaFinalizadaMostraEBaixa()
+        Produtos()
+        Executar("DELETE FROM sim_fpa02_anexos; DELETE FROM sim_fpa02_produto; DELETE FROM sim_ficha_analise_produto_02; DELETE FROM produto_img_manual")
+        Executar("INSERT INTO sim_ficha_analise_produto_02 (id, licensed_id, fase, status, referencia) VALUES (901,1,4,2,'CAM01'), (902,1,4,2,'BON01')")
+        Executar("INSERT INTO sim_fpa02_produto (ficha02_id, referencia, ean) VALUES (901,'CAM01','7890000000011'), (901,'CAM01','7890000000012'), (902,'BON01','7890000000013')")
+        Using bmp As New System.Drawing.Bitmap(4, 3), ms As New MemoryStream()
+            bmp.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+            Executar("INSERT INTO sim_fpa02_anexos (fpa02_id, nomearquivo, tipo, anexo) VALUES (901, 'CAM01_PRETO_1.JPG', 'JPG', @p0)", ms.ToArray())
+        End Using
+        Dim baixado = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), "CAM01_PRETO_1.JPG")
+        If File.Exists(baixado) Then File.Delete(baixado)
+
+        Menu().abreConsultaProdutos()
+        Dim f = Padrao(Of frmProdutos)()
+        Try
+            Using cp = AbrirCam01(f)
+                Assert.Equal({"CAM01_PRETO_1.JPG"}, Coluna(cp.dtgAnexos, "nomeArquivo"))
+                Assert.Equal(4, cp.pbxPreview.Image.Width)
+                Chamar(cp, "dtgAnexos_CellClick", cp.dtgAnexos, New DataGridViewCellEventArgs(cp.baixar.Index, 0))
+                Assert.True(File.Exists(baixado))
+            End Using
+            ' A finalised sheet without attachments gives no attachment line.
+            Chamar(f, "dtgDados_CellDoubleClick", f.dtgDados, New DataGridViewCellEventArgs(0, 0))
+            Using cp = Padrao(Of frmCadastrarProduto)()
+                Assert.Equal("BON01", cp.txtReferencia.Text)
+                Assert.Equal(0, cp.dtgAnexos.RowCount)
             End Using
         Finally
             f.Dispose()
