@@ -3,7 +3,7 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 
-PKGS="mono-complete xvfb xauth postgresql"
+PKGS="mono-complete xvfb xauth postgresql vsftpd"
 missing=""
 for p in $PKGS; do dpkg -s "$p" >/dev/null 2>&1 || missing="$missing $p"; done
 if [ -n "$missing" ]; then
@@ -16,3 +16,14 @@ service postgresql start >/dev/null
 until su postgres -c "pg_isready -q -h 127.0.0.1"; do sleep 1; done
 su postgres -c "psql -tAc \"SELECT 1 FROM pg_roles WHERE rolname='eldalor'\"" | grep -q 1 ||
   su postgres -c "psql -qc \"CREATE ROLE eldalor LOGIN SUPERUSER PASSWORD 'eldalor'\""
+
+# FTP (vsftpd) on 127.0.0.1:21: local user eldalorftp (App.config's ftpLogin/ftpPass), chrooted in
+# its home, which holds CfgFTP's folders.
+id eldalorftp >/dev/null 2>&1 || useradd -m -d /srv/eldalorftp -s /bin/bash eldalorftp
+echo 'eldalorftp:eldalor' | chpasswd
+for d in ELDALOR2 ELDALOR2Desenvolvimento ELDALOR2LogImagens; do
+  install -d -o eldalorftp -g eldalorftp /srv/eldalorftp/galrovio/$d
+done
+chown eldalorftp:eldalorftp /srv/eldalorftp/galrovio
+mkdir -p /var/run/vsftpd/empty
+pgrep -x vsftpd >/dev/null || vsftpd "$PWD/scripts/vsftpd.conf"

@@ -20,7 +20,7 @@ Public Class CfgFTP
     Public Property ftpPass As String = ConfigurationManager.AppSettings("ftpPass")
 
     Public Property pastatemp As String = System.IO.Path.GetTempPath()
-    Public Property caminhoPadrao As String = "C:\Galrovio\Eldalor2\"
+    Public Property caminhoPadrao As String = ConfigurationManager.AppSettings("caminhoPadrao")
     ''' <summary>
     ''' Property initializers run in declaration order, so caminhoPadrao must stay above this line;
     ''' the value is copied once, and later changes to caminhoPadrao do not follow.

@@ -1,5 +1,7 @@
-' Placeholder until its issue writes this form.
+''' <summary>
+''' Wait box shown modally by frmELDALOR2 while its worker loads or sends the images; the form
+''' writes Label1 and closes it when the worker ends. It has no close box of its own.
+''' </summary>
 Public Class frmLoading
-    Inherits System.Windows.Forms.Form
-    Public Label1 As New Label
+
 End Class

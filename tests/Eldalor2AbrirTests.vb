@@ -1,0 +1,162 @@
+Imports System.IO
+Imports System.Net
+Imports System.Drawing
+
+''' <summary>
+''' frmELDALOR2 opened as the program opens it: a new sheet from the menu's "Nova ELDALOR 2", an
+''' existing one with idEldalor2 set before Show (sheets 1000-1999; images on the FTP server).
+''' </summary>
+Public Class Eldalor2AbrirTests
+
+    Private ReadOnly cFTP As New CfgFTP
+
+    Public Sub New()
+        Executar("DELETE FROM sim_ficha_analise_produto_02 WHERE id BETWEEN 1000 AND 1999; DELETE FROM sim_fpa02_produto WHERE ficha02_id BETWEEN 1000 AND 1999 OR ean LIKE '789100000%'")
+        Executar("DELETE FROM sim_ficha_analise_produto_01 WHERE id BETWEEN 1000 AND 1999")
+    End Sub
+
+    ''' <summary>The menu's tile "Nova ELDALOR 2" (abreEldalorNova), answering the form's boxes.</summary>
+    Private Function AbreNova() As frmELDALOR2
+        Dim menu = Padrao(Of frmMenu)()
+        menu.strUsuarioLogadoID = 1
+        menu.listaLicenciados.Clear()
+        menu.listaLicenciados.Add(1)
+        menu.abreEldalorNova()
+        Return Padrao(Of frmELDALOR2)()
+    End Function
+
+    ''' <summary>An existing sheet, opened as the sheet list opens it.</summary>
+    Private Function AbreExistente(id As Integer) As frmELDALOR2
+        Dim f = Padrao(Of frmELDALOR2)()
+        f.Dispose()
+        f = Padrao(Of frmELDALOR2)()
+        f.idEldalor2 = id
+        f.licensed_id = 1
+        f.usuarioLogadoID = 1
+        f.Show()
+        Return f
+    End Function
+
+    Private Sub EnviaFtp(pasta As String, id As Integer, nome As String)
+        Try
+            Dim mkd = CType(WebRequest.Create(cFTP.ftp & pasta & id), FtpWebRequest)
+            mkd.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
+            mkd.Method = WebRequestMethods.Ftp.MakeDirectory
+            mkd.GetResponse().Close()
+        Catch ex As WebException
+        End Try
+        Dim arquivo = Path.Combine(Path.GetTempPath(), nome)
+        Using bmp As New Bitmap(20, 20)
+            bmp.Save(arquivo, Imaging.ImageFormat.Jpeg)
+        End Using
+        My.Computer.Network.UploadFile(arquivo, cFTP.ftp & pasta & id & "/" & nome, cFTP.ftpLogin, cFTP.ftpPass)
+    End Sub
+
+    <Fact>
+    Public Sub NovaAbreEmFase1ComAsListasDoLicenciado()
+        Executar("INSERT INTO sim_ficha_analise_produto_01 (id, licensed_id, fase, status) VALUES (1001,1,4,2),(1002,1,1,1)")
+        Using cx As New Caixas()
+            Dim f = AbreNova()
+            Try
+                Assert.Empty(cx.Textos)
+                Assert.Equal("1-DESENVOLVIMENTO", f.cbxFase.Text)
+                Assert.Equal("Licenciado Padrão", f.txtLicenciado.Text)
+                Assert.Equal({"1001"}, f.cbxEldalor1.Items.Cast(Of String).ToArray())
+                Assert.Equal({"ACESSORIOS", "CALCADOS", "VESTUARIO"}, f.cbxCategoria.Items.Cast(Of Object).Select(Function(i) i.ToString()).ToArray())
+                Assert.Equal({"", "AZUL", "BRANCO", "PRETO", "VERMELHO"}, f.cbxCor.Items.Cast(Of Object).Select(Function(i) i.ToString()).ToArray())
+                Assert.Equal(4, f.cbxDepartamento.Items.Count)
+                Assert.True(f.btnSalvarEldalor.Visible)
+                Assert.False(f.btnEnviarAnalise.Visible)
+                Assert.Equal(Color.FromArgb(255, 193, 179), f.txtReferencia.BackColor)
+            Finally
+                f.Dispose()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExistenteMostraSeusCamposESkus()
+        Executar("INSERT INTO sim_ficha_analise_produto_02 (id, licensed_id, fase, referencia, descricao, ncm, category_id, subcategory_id, type_id, department_id, data_lancamento, aprovado_analise, obs_analise, categoriaview) " &
+                 "VALUES (1101, 1, 1, 'REF1101', 'Camiseta teste', '61091000', 1, 1, 2, 2, '2025-03-04', true, 'ok', 'CAMISAS')")
+        Executar("INSERT INTO sim_fpa02_produto (ficha02_id, referencia, ean, color_id, size_id) VALUES (1101,'REF1101','7891000000011',3,2),(1101,'REF1101','7891000000028',1,3)")
+        Using cx As New Caixas()
+            Dim f = AbreExistente(1101)
+            Try
+                Assert.Equal("1101", f.txtIDEldalor2.Text)
+                Assert.Equal("1-DESENVOLVIMENTO", f.cbxFase.Text)
+                Assert.Equal("REF1101", f.txtReferencia.Text)
+                Assert.Equal("Camiseta teste", f.txtDescricao.Text)
+                Assert.Equal("VESTUARIO", f.cbxCategoria.Text)
+                Assert.Equal("CAMISETA", f.cbxSubCategoria.Text)
+                Assert.Equal("MANGA LONGA", f.cbxTipo.Text)
+                Assert.Equal("FEMININO", f.cbxDepartamento.Text)
+                Assert.Equal(New Date(2025, 3, 4), f.dtpLancamento.Value.Date)
+                Assert.Equal("SIM", f.cbxAprovadoAnalise.Text)
+                Assert.True(f.txtCategoriaView.Visible)
+                Assert.False(f.txtTipoView.Visible)
+                Assert.Equal({"7891000000011|AZUL|M", "7891000000028|PRETO|G"},
+                             f.dtgSKUs.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(f.cEan.Index).Value & "|" & r.Cells(f.cCor.Index).Value.ToString() & "|" & r.Cells(f.cTamanho.Index).Value.ToString()).ToArray())
+                Assert.True(f.btnEnviarAnalise.Visible)
+                Assert.True(f.txtReferencia.Enabled)
+            Finally
+                f.Dispose()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImagensChegamDoFtpNaPastaLocal()
+        Executar("INSERT INTO sim_ficha_analise_produto_02 (id, licensed_id, fase, referencia) VALUES (1201, 1, 1, 'REF1201'), (1202, 1, 4, 'REF1202')")
+        Executar("INSERT INTO sim_fpa02_produto (ficha02_id, referencia, ean, color_id, size_id) VALUES (1201,'REF1201','7891000000035',3,2),(1202,'REF1202','7891000000042',4,2)")
+        EnviaFtp(cFTP.ftpFolderTmp, 1201, "1201_REF1201_AZUL_1.jpg")
+        EnviaFtp(cFTP.ftpFolder, 1202, "1202_REF1202_VERMELHO_2.jpg")
+        Using cx As New Caixas()
+            Dim f = AbreExistente(1201)
+            Try
+                Assert.True(File.Exists(Path.Combine(Path.GetTempPath(), "1201", "1201_REF1201_AZUL_1.jpg")))
+                Assert.Equal("AZUL", f.pnlImagens.Controls("pbx1").Tag)
+                Assert.EndsWith("1201_REF1201_AZUL_1.jpg", f.pbxImagem1.Tag)
+                Assert.Equal("SEM IMAGEM", f.pbxImagem2.Tag)
+            Finally
+                f.Dispose()
+            End Try
+
+            ' A finalised sheet takes its images from the final folder, and its fields are locked.
+            f = AbreExistente(1202)
+            Try
+                Assert.True(File.Exists(Path.Combine(Path.GetTempPath(), "1202", "1202_REF1202_VERMELHO_2.jpg")))
+                Assert.EndsWith("1202_REF1202_VERMELHO_2.jpg", f.pbxImagem2.Tag)
+                Assert.True(f.btnSolicitarAlteracao.Visible)
+                Assert.False(f.btnSalvarEldalor.Visible)
+                Assert.True(f.txtDescricao.ReadOnly)
+            Finally
+                f.Dispose()
+            End Try
+            Assert.Empty(cx.Textos)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AdicionarSkuRecusaEanRuimEAceitaBom()
+        Using cx As New Caixas()
+            Dim f = AbreNova()
+            Try
+                f.txtReferencia.Text = "REFNOVA"
+                f.TabControl1.SelectedTab = f.tpgSKU
+                f.cbxCor.SelectedIndex = f.cbxCor.FindStringExact("AZUL")
+                f.cbxTamanho.SelectedIndex = f.cbxTamanho.FindStringExact("M")
+                f.txtEan.Text = "78910000000A5"
+                f.btnAdicionarSKU.PerformClick()
+                Assert.Equal({"Ean inválido."}, cx.Textos)
+                Assert.Equal(0, f.dtgSKUs.RowCount)
+
+                f.txtEan.Text = "7891000000059"
+                f.btnAdicionarSKU.PerformClick()
+                Assert.Equal(1, f.dtgSKUs.RowCount)
+                Assert.Equal("AZUL", f.pnlImagens.Controls("pbx1").Tag)
+            Finally
+                f.Dispose()
+            End Try
+        End Using
+    End Sub
+End Class
