@@ -8,6 +8,8 @@ bash scripts/db.sh "$db" --fresh
 dotnet build tests/ELDALOR.Tests.vbproj -nologo -v q
 # The tests read src/App.config; they use their own database.
 sed -i "s/Database=eldalor;/Database=$db;/g" tests/bin/Debug/net48/ELDALOR.Tests.dll.config
+# ... and their own folder for new sheets' images.
+sed -i "s#/var/tmp/Galrovio/Eldalor2/#${TMPDIR:-/tmp}/Galrovio/Eldalor2/#" tests/bin/Debug/net48/ELDALOR.Tests.dll.config
 export MONO_IOMAP=all
 out=$(mktemp)
 set +e

@@ -343,6 +343,24 @@ Partial Public Class frmELDALOR2
     End Sub
 
     ''' <summary>
+    ''' An edited colour or size cell keeps its MeuItemData, which the grid's readers cast to: the
+    ''' chosen text is mapped back to the cell's item (Mono's grid hands back the text).
+    ''' </summary>
+    Private Sub dtgSKUs_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles dtgSKUs.CellValueChanged
+        If e.RowIndex >= 0 And (e.ColumnIndex = cCor.Index Or e.ColumnIndex = cTamanho.Index) Then
+            Dim celula As DataGridViewComboBoxCell = dtgSKUs.Item(e.ColumnIndex, e.RowIndex)
+            If TypeOf celula.Value Is String Then
+                For Each item As MeuItemData In celula.Items
+                    If item.Descricao = celula.Value Then
+                        celula.Value = item
+                        Exit For
+                    End If
+                Next
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
     ''' The remove column (shown for new sheets) takes its row out of the grid.
     ''' </summary>
     Private Sub dtgSKUs_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dtgSKUs.CellClick

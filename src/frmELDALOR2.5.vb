@@ -388,6 +388,7 @@ Partial Public Class frmELDALOR2
 
         If Not pbx.Image Is Nothing Then
             pbx.Image.Dispose()
+            pbx.Image = Nothing
         End If
         Dim caminhoArquivo As String = RetornaCaminhoArquivo()
         If caminhoArquivo = "" Then
@@ -412,7 +413,11 @@ Partial Public Class frmELDALOR2
                     Dim fs As New System.IO.FileStream(caminhoArquivo, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                     ' Copying into a new Bitmap lets the stream be closed right away. An image
                     ' from Image.FromStream alone needs its stream kept open.
-                    Dim bmp As New System.Drawing.Bitmap(System.Drawing.Image.FromStream(fs))
+                    Dim original As Image = System.Drawing.Image.FromStream(fs)
+                    Dim bmp As New System.Drawing.Bitmap(original)
+                    ' The copy takes the display's resolution (none under Mono), so the file's is
+                    ' carried over for the dpi check below.
+                    bmp.SetResolution(original.HorizontalResolution, original.VerticalResolution)
                     fs.Close()
                     If Not bmp.Height = 1000 Or Not bmp.Width = 1000 Then
                         MsgBox("A imagem deve possuir dimensões 1000x1000.")
@@ -433,7 +438,8 @@ Partial Public Class frmELDALOR2
                     ' "ABC", colour "AZUL", position 2 gives "12_ABC_AZUL_2.jpg". Saving
                     ' re-encodes the image, so the stored size can differ from the size checked
                     ' above.
-                    bmp.Save(cFTP.pastatemp & idEldalor2 & "\" & idEldalor2 & "_" & referenciaSelecionada & "_" & corSelecionada & "_" & posicao & ".jpg", Imaging.ImageFormat.Jpeg)
+                    ' GDI+ takes the path as it is (Mono maps no "\" here); "/" works on both.
+                    bmp.Save(cFTP.pastatemp & idEldalor2 & "/" & idEldalor2 & "_" & referenciaSelecionada & "_" & corSelecionada & "_" & posicao & ".jpg", Imaging.ImageFormat.Jpeg)
 
                     liberaImagens()
                     ' carregaImagensCores selects the first colour, so the current colour and, in
@@ -512,7 +518,7 @@ Partial Public Class frmELDALOR2
 
 
     Public Sub carregaImagensCores()
-        For Each c In pnlImagens.Controls
+        For Each c In pnlImagens.Controls.Cast(Of Control).ToList()
             c.dispose()
         Next
         Try

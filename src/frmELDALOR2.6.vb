@@ -149,8 +149,10 @@ Partial Public Class frmELDALOR2
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 ' DoDragDrop does not return until the drop or cancel finishes. The Image is
                 ' offered as bitmap data, which is the only format DragEnters and DragDrops
-                ' accept.
-                sender.DoDragDrop(sender.Image, DragDropEffects.All)
+                ' accept (named, since Mono files a bare Image under its type name).
+                ' The source slot is recorded here: Mono raises no DragEnter on the source box.
+                indice1 = sender.Name.ToString.Substring(sender.Name.ToString.Length - 1, 1)
+                sender.DoDragDrop(New DataObject(DataFormats.Bitmap, sender.Image), DragDropEffects.All)
             End If
         Catch ex As Exception
 

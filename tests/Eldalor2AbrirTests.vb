@@ -159,4 +159,42 @@ Public Class Eldalor2AbrirTests
             End Try
         End Using
     End Sub
+
+    ''' <summary>
+    ''' A new sheet's colour changed in the grid takes its images along (corAnteriorEdicao is set
+    ''' when the edit begins), and the remove column takes its row out.
+    ''' </summary>
+    <Fact>
+    Public Sub EditarCorLevaAsImagensERemoverTiraALinha()
+        Using cx As New Caixas(DialogResult.Yes)
+            Dim f = AbreNova()
+            Try
+                f.txtReferencia.Text = "REFCOR"
+                f.TabControl1.SelectedTab = f.tpgSKU
+                f.cbxCor.SelectedIndex = f.cbxCor.FindStringExact("AZUL")
+                f.cbxTamanho.SelectedIndex = f.cbxTamanho.FindStringExact("M")
+                f.txtEan.Text = "7891000000066"
+                f.btnAdicionarSKU.PerformClick()
+                Dim pasta = Path.Combine(New CfgFTP().caminhoPadrao, "0")
+                File.WriteAllText(Path.Combine(pasta, "0_REFCOR_AZUL_1.jpg"), "x")
+
+                f.dtgSKUs.CurrentCell = f.dtgSKUs(f.cCor.Index, 0)
+                f.dtgSKUs.BeginEdit(False)
+                Dim combo = CType(f.dtgSKUs.EditingControl, ComboBox)
+                combo.SelectedIndex = combo.FindStringExact("PRETO")
+                f.dtgSKUs.EndEdit()
+
+                Assert.IsType(Of MeuItemData)(f.dtgSKUs(f.cCor.Index, 0).Value)
+                Assert.Equal("PRETO", f.dtgSKUs(f.cCor.Index, 0).Value.ToString())
+                Assert.True(File.Exists(Path.Combine(pasta, "0_REFCOR_PRETO_1.jpg")))
+                Assert.False(File.Exists(Path.Combine(pasta, "0_REFCOR_AZUL_1.jpg")))
+
+                Dim clique = GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                clique.Invoke(f.dtgSKUs, {New DataGridViewCellEventArgs(f.cRemover.Index, 0)})
+                Assert.Equal(0, f.dtgSKUs.RowCount)
+            Finally
+                f.Dispose()
+            End Try
+        End Using
+    End Sub
 End Class
