@@ -26,4 +26,8 @@ for d in ELDALOR2 ELDALOR2Desenvolvimento ELDALOR2LogImagens; do
 done
 chown eldalorftp:eldalorftp /srv/eldalorftp/galrovio
 mkdir -p /var/run/vsftpd/empty
-pgrep -x vsftpd >/dev/null || vsftpd "$PWD/scripts/vsftpd.conf"
+# (Debian's own service, with its default configuration, is stopped if the package started it.)
+if ! pgrep -f "vsftpd .*scripts/vsftpd.conf" >/dev/null; then
+  service vsftpd stop >/dev/null 2>&1 || true
+  vsftpd "$PWD/scripts/vsftpd.conf"
+fi

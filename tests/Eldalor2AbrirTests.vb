@@ -126,13 +126,21 @@ Public Class Eldalor2AbrirTests
             Try
                 Assert.True(File.Exists(Path.Combine(Path.GetTempPath(), "1202", "1202_REF1202_VERMELHO_2.jpg")))
                 Assert.EndsWith("1202_REF1202_VERMELHO_2.jpg", f.pbxImagem2.Tag)
-                Assert.True(f.btnSolicitarAlteracao.Visible)
                 Assert.False(f.btnSalvarEldalor.Visible)
                 Assert.True(f.txtDescricao.ReadOnly)
+                Assert.Empty(cx.Textos)
+
+                ' "Solicitar Alteração" reloads the sheet in place, keeping its tabs.
+                Dim abas = f.TabControl1.TabPages.Count
+                cx.Resposta = DialogResult.Yes
+                f.btnSolicitarAlteracao.PerformClick()
+                Assert.Equal(1, Escalar("SELECT alterar_finalizada FROM sim_ficha_analise_produto_02 WHERE id=1202"))
+                Assert.False(f.btnSolicitarAlteracao.Visible)
+                Assert.Equal(abas, f.TabControl1.TabPages.Count)
+                Assert.Equal(1, f.dtgSKUs.RowCount)
             Finally
                 f.Dispose()
             End Try
-            Assert.Empty(cx.Textos)
         End Using
     End Sub
 
