@@ -68,6 +68,11 @@ Public Class Eldalor2AbrirTests
                 Assert.True(f.btnSalvarEldalor.Visible)
                 Assert.False(f.btnEnviarAnalise.Visible)
                 Assert.Equal(Color.FromArgb(255, 193, 179), f.txtReferencia.BackColor)
+
+                ' Leaving the category fills the empty dimensions with its defaults.
+                f.cbxCategoria.SelectedIndex = f.cbxCategoria.FindStringExact("VESTUARIO")
+                GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.cbxCategoria, {EventArgs.Empty})
+                Assert.Equal({"3.00", "30.00", "40.00", "0.300"}, {f.txtAltura.Text, f.txtLargura.Text, f.txtComprimento.Text, f.txtPeso.Text})
             Finally
                 f.Dispose()
             End Try
