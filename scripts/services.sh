@@ -3,7 +3,7 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 
-PKGS="mono-complete xvfb xauth postgresql"
+PKGS="mono-complete xvfb xauth postgresql firebird3.0-server"
 missing=""
 for p in $PKGS; do dpkg -s "$p" >/dev/null 2>&1 || missing="$missing $p"; done
 if [ -n "$missing" ]; then
@@ -16,3 +16,26 @@ service postgresql start >/dev/null
 until su postgres -c "pg_isready -q -h 127.0.0.1"; do sleep 1; done
 su postgres -c "psql -tAc \"SELECT 1 FROM pg_roles WHERE rolname='eldalor'\"" | grep -q 1 ||
   su postgres -c "psql -qc \"CREATE ROLE eldalor LOGIN SUPERUSER PASSWORD 'eldalor'\""
+
+# Firebird 3 on 127.0.0.1:3050, the Millennium ERP's database (App.config's MILLENNIUM_* strings): SYSDBA's
+# password "eldalor" (the package sets a random one) and the database made by stubs/Millennium/millennium.sql.
+service firebird3.0 start >/dev/null
+until (exec 3<>/dev/tcp/127.0.0.1/3050) 2>/dev/null; do sleep 1; done
+if ! gsec -user SYSDBA -password eldalor -display SYSDBA >/dev/null 2>&1; then
+  . /etc/firebird/3.0/SYSDBA.password
+  gsec -user SYSDBA -password "$ISC_PASSWORD" -modify SYSDBA -pw eldalor
+  sed -i 's/^ISC_PASSWORD=.*/ISC_PASSWORD="eldalor"/' /etc/firebird/3.0/SYSDBA.password
+fi
+if [ ! -f /var/lib/firebird/eldalor/millennium.fdb ]; then
+  install -d -o firebird -g firebird /var/lib/firebird/eldalor
+  isql-fb -q -user SYSDBA -password eldalor -i stubs/Millennium/millennium.sql
+fi
+
+# The shop's catalogue API stand-in (stubs/VtexCatalogo) on App.config's vtexUrl, in the background.
+vtex=$(grep -o 'key="vtexUrl" value="[^"]*"' src/App.config | cut -d'"' -f4)
+porta=$(echo "$vtex" | sed -E 's#.*:([0-9]+)/?$#\1#')
+if ! (exec 3<>/dev/tcp/127.0.0.1/"$porta") 2>/dev/null; then
+  dotnet build stubs/VtexCatalogo/VtexCatalogo.vbproj -nologo -v q >/dev/null
+  setsid nohup mono stubs/VtexCatalogo/bin/Debug/net48/VtexCatalogo.exe >/tmp/vtex-catalogo.log 2>&1 < /dev/null &
+  until (exec 3<>/dev/tcp/127.0.0.1/"$porta") 2>/dev/null; do sleep 1; done
+fi

@@ -79,10 +79,10 @@ WHERE vitrine =2 AND vs.PRODUTO =" & idProduto
                     If lCorFotos.Count > 0 Then
 
                         Dim requestSKUListImage As HttpWebRequest = WebRequest.Create(
-                        "https://shop.example/api/catalog/pvt/stockkeepingunit/" & kvp.Value & "/file/")
+                        configVTEX.url & "api/catalog/pvt/stockkeepingunit/" & kvp.Value & "/file/")
 
-                        requestSKUListImage.Headers.Add("X-VTEX-API-AppKey", "YOUR_VTEX_APP_KEY")
-                        requestSKUListImage.Headers.Add("X-VTEX-API-AppToken", "YOUR_VTEX_APP_TOKEN")
+                        requestSKUListImage.Headers.Add("X-VTEX-API-AppKey", configVTEX.appKey)
+                        requestSKUListImage.Headers.Add("X-VTEX-API-AppToken", configVTEX.appToken)
 
                         requestSKUListImage.ContentType = "application/json"
                         requestSKUListImage.Accept = "application/json"
@@ -99,10 +99,10 @@ WHERE vitrine =2 AND vs.PRODUTO =" & idProduto
 
                         For Each foto In lCorFotos
                             requestSKUListImage = WebRequest.Create(
-                            "https://shop.example/api/catalog/pvt/stockkeepingunit/" & kvp.Value & "/file/")
+                            configVTEX.url & "api/catalog/pvt/stockkeepingunit/" & kvp.Value & "/file/")
 
-                            requestSKUListImage.Headers.Add("X-VTEX-API-AppKey", "YOUR_VTEX_APP_KEY")
-                            requestSKUListImage.Headers.Add("X-VTEX-API-AppToken", "YOUR_VTEX_APP_TOKEN")
+                            requestSKUListImage.Headers.Add("X-VTEX-API-AppKey", configVTEX.appKey)
+                            requestSKUListImage.Headers.Add("X-VTEX-API-AppToken", configVTEX.appToken)
 
                             requestSKUListImage.ContentType = "application/json"
                             requestSKUListImage.Accept = "application/json"
@@ -117,7 +117,7 @@ WHERE vitrine =2 AND vs.PRODUTO =" & idProduto
                             postData += """Label"": """"," & vbCrLf
                             postData += """Name"": """ & foto & ""","
                             postData += """Text"": null,"
-                            postData += """Url"": ""http://ftp.example/" & foto & """"
+                            postData += """Url"": """ & configFTP.urlImagens & foto & """"
                             postData += "}"
 
                             Dim codificador = New UTF8Encoding()
