@@ -3,7 +3,7 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 
-PKGS="mono-complete xvfb xauth postgresql"
+PKGS="mono-complete xvfb xauth postgresql python3-aiosmtpd openssl ca-certificates-mono"
 missing=""
 for p in $PKGS; do dpkg -s "$p" >/dev/null 2>&1 || missing="$missing $p"; done
 if [ -n "$missing" ]; then
@@ -16,3 +16,23 @@ service postgresql start >/dev/null
 until su postgres -c "pg_isready -q -h 127.0.0.1"; do sleep 1; done
 su postgres -c "psql -tAc \"SELECT 1 FROM pg_roles WHERE rolname='eldalor'\"" | grep -q 1 ||
   su postgres -c "psql -qc \"CREATE ROLE eldalor LOGIN SUPERUSER PASSWORD 'eldalor'\""
+
+# SMTP on 127.0.0.1:2525 (cfg_email_envio): scripts/smtp.py, STARTTLS on a self-signed certificate
+# that Mono trusts; the mail lands in /var/lib/eldalor-smtp/Maildir.
+smtp=/var/lib/eldalor-smtp
+if ! (exec 3<>/dev/tcp/127.0.0.1/2525) 2>/dev/null; then
+  mkdir -p $smtp
+  [ -f $smtp/cert.pem ] || openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj /CN=127.0.0.1 \
+    -addext "subjectAltName=DNS:127.0.0.1,DNS:localhost,IP:127.0.0.1" -keyout $smtp/key.pem -out $smtp/cert.pem 2>/dev/null
+  if ! cmp -s $smtp/cert.pem /usr/local/share/ca-certificates/eldalor-smtp.crt; then
+    cp $smtp/cert.pem /usr/local/share/ca-certificates/eldalor-smtp.crt
+    update-ca-certificates >/dev/null 2>&1
+  fi
+  # OpenSSL 3's defaults refuse the TLS that Mono's SmtpClient offers.
+  printf '%s\n' 'openssl_conf = openssl_init' '[openssl_init]' 'ssl_conf = ssl_sect' '[ssl_sect]' \
+    'system_default = system_default_sect' '[system_default_sect]' 'MinProtocol = TLSv1' \
+    'CipherString = DEFAULT@SECLEVEL=0' > $smtp/openssl.cnf
+  OPENSSL_CONF=$smtp/openssl.cnf setsid /usr/bin/python3 scripts/smtp.py 2525 $smtp/cert.pem $smtp/key.pem \
+    $smtp/Maildir </dev/null >$smtp/log 2>&1 &
+  for _ in $(seq 100); do (exec 3<>/dev/tcp/127.0.0.1/2525) 2>/dev/null && break; sleep 0.2; done
+fi

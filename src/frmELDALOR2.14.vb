@@ -15,12 +15,6 @@ Partial Public Class frmELDALOR2
     Private Sub carregaELDALOR()
     End Sub
 
-    Private Sub salvarEldalor()
-    End Sub
-
     Private Sub getDimensoes()
-    End Sub
-
-    Private Sub gerarProduct(cnn As NpgsqlConnection)
     End Sub
 End Class

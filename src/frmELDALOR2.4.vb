@@ -328,7 +328,7 @@ Partial Public Class frmELDALOR2
 
             enviarFtp = False
         ElseIf funcao = "ATUALIZA DESENVOLVIMENTO" Then
-            enviarImagens("OFICIAL", _tipoConexao)
+            enviarImagens("DESENVOLVIMENTO", _tipoConexao)
 
             enviarFtp = False
         End If
