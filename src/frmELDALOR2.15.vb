@@ -52,12 +52,12 @@ Partial Public Class frmELDALOR2
             {"data_desenvolvimento", dataOuNula(dtpDesenvolvimento)}, {"data_lancamento", dataOuNula(dtpLancamento)}, {"origem", cbxOrigem.Text},
             {"altura", numeroOuNulo(txtAltura.Text)}, {"largura", numeroOuNulo(txtLargura.Text)}, {"comprimento", numeroOuNulo(txtComprimento.Text)}, {"peso", numeroOuNulo(txtPeso.Text)},
             {"palavras_chave", txtPalavrasChave.Text}, {"nome_complemento", txtNomeComplementar.Text}, {"descricao_produto_anuncio", txtDescricaoProdutoAnuncio.Text},
-            {"aprovado_analise", simNao(cbxAprovadoAnalise)}, {"exclusivo_licenciado", simNao(cbxExclusivoLicenciado)}, {"obs_analise", txtObsAnalise.Text},
+            {"aprovado_analise", valorSimNao(cbxAprovadoAnalise)}, {"exclusivo_licenciado", valorSimNao(cbxExclusivoLicenciado)}, {"obs_analise", txtObsAnalise.Text},
             {"aprovacao_expositor", chkExpositor.Checked}, {"aprovacao_embalagem", chkEmbalagem.Checked}, {"aprovacao_programacao_visual", chkProgramacaoVisual.Checked}, {"aprovacao_modelo", chkModelo.Checked},
-            {"modelo_confere", simNao(cbxModelo)}, {"prog_visual_desenv", simNao(cbxProgVisualDesenv)}, {"obs_desenvolvimento", txtObsDesenvolvimento.Text},
-            {"prog_visual_mkt", simNao(cbxProgVisualMkt)}, {"obs_marketing", txtObsMarketing.Text}, {"especifico_franquias", simNao(cbxEspecificoFranquias)}, {"obs_comercial", txtObsComercial.Text},
-            {"mkp_nome", simNao(cbxMkpNome)}, {"mkp_descricao", simNao(cbxMkpDescricao)}, {"mkp_caracteristica", simNao(cbxMkpCaracteristica)}, {"mkp_imagens", simNao(cbxMkpImagens)},
-            {"mkp_dimensoes", simNao(cbxMkpDimensoes)}, {"mkp_observacao", txtMkpObservacao.Text}}
+            {"modelo_confere", valorSimNao(cbxModelo)}, {"prog_visual_desenv", valorSimNao(cbxProgVisualDesenv)}, {"obs_desenvolvimento", txtObsDesenvolvimento.Text},
+            {"prog_visual_mkt", valorSimNao(cbxProgVisualMkt)}, {"obs_marketing", txtObsMarketing.Text}, {"especifico_franquias", valorSimNao(cbxEspecificoFranquias)}, {"obs_comercial", txtObsComercial.Text},
+            {"mkp_nome", valorSimNao(cbxMkpNome)}, {"mkp_descricao", valorSimNao(cbxMkpDescricao)}, {"mkp_caracteristica", valorSimNao(cbxMkpCaracteristica)}, {"mkp_imagens", valorSimNao(cbxMkpImagens)},
+            {"mkp_dimensoes", valorSimNao(cbxMkpDimensoes)}, {"mkp_observacao", txtMkpObservacao.Text}}
         For i As Integer = 1 To 8
             campos.Add("inf_complementar_" & i, tpgInfAdicionais.Controls("cbxInfAdicional" & i).Text)
             campos.Add("inf_complementar_cat_" & i, If(categoria IsNot Nothing AndAlso categoria.category_id > 0, tpgInfAdicionaisCat.Controls("cbxInfAdicionalCat" & i).Text, ""))
@@ -225,7 +225,7 @@ Partial Public Class frmELDALOR2
     End Function
 
     ''' <summary>The ""/SIM/NAO combos as boolean, NULL when unanswered.</summary>
-    Private Function simNao(cbx As ComboBox) As Object
+    Private Function valorSimNao(cbx As ComboBox) As Object
         Return If(cbx.Text = "SIM", CObj(True), If(cbx.Text = "NAO", CObj(False), DBNull.Value))
     End Function
 End Class
