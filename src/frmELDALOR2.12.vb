@@ -500,8 +500,9 @@ Partial Public Class frmELDALOR2
 
         liberaImagens()
         ' The form is rebuilt from scratch and reloaded as an existing ELDALOR, so every control shows
-        ' the state after the upload.
-        Me.Controls.Clear()
+        ' the state after the upload. The old controls are disposed, not only removed: a removed one
+        ' could still be painted with the images liberaImagens disposed.
+        For Each c As Control In Me.Controls.Cast(Of Control).ToList() : c.Dispose() : Next
         isEldalorNova = False
 
         InitializeComponent()

@@ -133,7 +133,7 @@ Partial Public Class frmELDALOR2
 
         ' Reloaded as an existing sheet, as after "Fotos FTP".
         liberaImagens()
-        Me.Controls.Clear()
+        For Each c As Control In Me.Controls.Cast(Of Control).ToList() : c.Dispose() : Next
         isEldalorNova = False
         InitializeComponent()
         frmELDALOR_Load(Nothing, Nothing)
