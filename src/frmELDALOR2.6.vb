@@ -445,15 +445,16 @@ Partial Public Class frmELDALOR2
             Dim cont As Integer = 1
 
             For Each linhaTratada As Object In objReader
-                ' Linha tratada para peg,ar o último nome
-                Dim nome2 As String = Replace(Replace(linhaTratada, idEldalor2 & "_", ""), idEldalor2 & "/", "")
+                ' Linha tratada para peg,ar o último nome (only the first "<id>_" and "<id>/" go, so a
+                ' reference that ends in the id keeps it)
+                Dim nome2 As String = Replace(Replace(linhaTratada, idEldalor2 & "_", "", 1, 1), idEldalor2 & "/", "", 1, 1)
 
                 ' Stamp format is yyyyMMdd_HHmmss. Now is read separately for each part.
                 Dim horario As String = "" & Now.Year & Now.Month.ToString.PadLeft(2, "0") & Now.Day.ToString.PadLeft(2, "0") & "_" & Now.Hour.ToString.PadLeft(2, "0") & Now.Minute.ToString.PadLeft(2, "0") & Now.Second.ToString.PadLeft(2, "0")
                 ' Log name is the stripped name without ".jpg", plus "_" and the stamp. For
                 ' example, "REF_AZUL_1" becomes "REF_AZUL_1_<stamp>.jpg", so repeated publishes
                 ' keep separate log copies.
-                Dim nome As String = Replace(Replace(Replace(linhaTratada, idEldalor2 & "_", ""), idEldalor2 & "/", ""), ".jpg", "") & "_" & horario & ".jpg"
+                Dim nome As String = Replace(Replace(Replace(linhaTratada, idEldalor2 & "_", "", 1, 1), idEldalor2 & "/", "", 1, 1), ".jpg", "") & "_" & horario & ".jpg"
                 ' Baixa a imagem do ftp local pra validar no ftp de produção
                 My.Computer.Network.DownloadFile(cFTP.ftp & cFTP.ftpFolder & linhaTratada, cFTP.pastatemp & linhaTratada, cFTP.ftpLogin, cFTP.ftpPass)
                 ' Sobe pra produção

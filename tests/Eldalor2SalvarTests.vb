@@ -33,9 +33,9 @@ Public Class Eldalor2SalvarTests
         Executar("INSERT INTO sim_ficha_analise_produto_02 (id, licensed_id, fase, status, referencia, descricao, release, caracteristicas_produto, ncm, ipi, preco_sell_in, preco_sell_out, " &
                  "data_desenvolvimento, data_lancamento, origem, category_id, subcategory_id, type_id, department_id, measureunit_id, collection_id, funcionalidade_id, linha_id, division_id, garantia_id, data_envio_analise) " &
                  "VALUES (@p0, 1, @p1, @p2, @p3, 'Camiseta basica', 'Camiseta de algodao', 'Algodao', @p4, 5, 20, 40, '2025-01-10', '2025-03-01', 'BRASIL', 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, now())",
-                 id, fase, status, "REFX" & id - 2000, If(ncm, CObj(DBNull.Value)))
+                 id, fase, status, "REF" & id, If(ncm, CObj(DBNull.Value)))
         Executar("INSERT INTO sim_fpa02_produto (ficha02_id, referencia, ean, color_id, size_id) VALUES (@p0, @p1, @p2, 3, 1), (@p0, @p1, @p3, 3, 2)",
-                 id, "REFX" & id - 2000, Ean(id, 1), Ean(id, 2))
+                 id, "REF" & id, Ean(id, 1), Ean(id, 2))
     End Sub
 
     ''' <summary>EAN-13 of SKU n of a sheet, with its check digit: 78920000, id - 2000, n.</summary>
@@ -65,13 +65,14 @@ Public Class Eldalor2SalvarTests
         End Try
     End Function
 
-    ''' <summary>The sheet's image folders on the FTP server, emptied (they are shared by every run).</summary>
+    ''' <summary>The sheet's image folders and published image on the FTP server, emptied (they are shared by every run).</summary>
     Private Sub LimpaFtp(id As Integer)
         For Each pasta In {cFTP.ftpFolderTmp, cFTP.ftpFolder}
             For Each nome In Ftp(pasta & id & "/", WebRequestMethods.Ftp.ListDirectory)
                 Ftp(pasta & id & "/" & nome, WebRequestMethods.Ftp.DeleteFile)
             Next
         Next
+        Ftp(cFTP.ftpFolderOficial & "REF" & id & "_AZUL_1.jpg", WebRequestMethods.Ftp.DeleteFile)
     End Sub
 
     Private Function Emails() As String()
@@ -132,8 +133,8 @@ Public Class Eldalor2SalvarTests
         InsereFicha(2100, 1, ncm:=Nothing)
         LimpaFtp(2100)
         Ftp(cFTP.ftpFolderTmp & "2100", WebRequestMethods.Ftp.MakeDirectory)
-        Jpg(Path.Combine(Path.GetTempPath(), "2100_REFX100_AZUL_1.jpg"))
-        My.Computer.Network.UploadFile(Path.Combine(Path.GetTempPath(), "2100_REFX100_AZUL_1.jpg"), cFTP.ftp & cFTP.ftpFolderTmp & "2100/2100_REFX100_AZUL_1.jpg", cFTP.ftpLogin, cFTP.ftpPass)
+        Jpg(Path.Combine(Path.GetTempPath(), "2100_REF2100_AZUL_1.jpg"))
+        My.Computer.Network.UploadFile(Path.Combine(Path.GetTempPath(), "2100_REF2100_AZUL_1.jpg"), cFTP.ftp & cFTP.ftpFolderTmp & "2100/2100_REF2100_AZUL_1.jpg", cFTP.ftpLogin, cFTP.ftpPass)
         Using cx As New Caixas()
             Dim f = AbreExistente(2100)
             Try
@@ -155,10 +156,10 @@ Public Class Eldalor2SalvarTests
 
                 f.btnAprovar.PerformClick()
                 Assert.Equal("4|2", Escalar("SELECT concat_ws('|', fase, status) FROM sim_ficha_analise_produto_02 WHERE id=2100"))
-                Assert.Equal(Ean(2100, 1) & "|REFX100|3|1|1," & Ean(2100, 2) & "|REFX100|3|2|1", Escalar("SELECT string_agg(concat_ws('|', ean, reference, color_id, size_id, category_id), ',' ORDER BY ean) FROM product WHERE reference='REFX100'"))
+                Assert.Equal(Ean(2100, 1) & "|REF2100|3|1|1," & Ean(2100, 2) & "|REF2100|3|2|1", Escalar("SELECT string_agg(concat_ws('|', ean, reference, color_id, size_id, category_id), ',' ORDER BY ean) FROM product WHERE reference='REF2100'"))
                 Assert.Equal(0L, Escalar("SELECT COUNT(*) FROM sim_fpa02_produto WHERE ficha02_id=2100 AND NOT possuiprodutogerado"))
-                Assert.Equal({"2100_REFX100_AZUL_1.jpg"}, Ftp(cFTP.ftpFolder & "2100/", WebRequestMethods.Ftp.ListDirectory))
-                Assert.Contains("REFX100_AZUL_1.jpg", Ftp(cFTP.ftpFolderOficial, WebRequestMethods.Ftp.ListDirectory))
+                Assert.Equal({"2100_REF2100_AZUL_1.jpg"}, Ftp(cFTP.ftpFolder & "2100/", WebRequestMethods.Ftp.ListDirectory))
+                Assert.Contains("REF2100_AZUL_1.jpg", Ftp(cFTP.ftpFolderOficial, WebRequestMethods.Ftp.ListDirectory))
                 Assert.Equal("ELDALOR 2100 salva com sucesso.", cx.Textos.Last())
             Finally
                 f.Dispose()
@@ -193,14 +194,14 @@ Public Class Eldalor2SalvarTests
         Using cx As New Caixas()
             Dim f = AbreExistente(2200)
             Try
-                Jpg(Path.Combine(Path.GetTempPath(), "2200", "2200_REFX200_AZUL_1.jpg"))
+                Jpg(Path.Combine(Path.GetTempPath(), "2200", "2200_REF2200_AZUL_1.jpg"))
                 ' carregaELDALOR keeps the button hidden; in phase 7 it is the analyst's.
                 f.btnInclusao.Visible = True
                 f.btnInclusao.PerformClick()
                 Assert.Equal("4|2", Escalar("SELECT concat_ws('|', fase, status) FROM sim_ficha_analise_produto_02 WHERE id=2200"))
-                Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM product WHERE reference='REFX200' AND licensed_id=1 AND ncm='61091000'"))
-                Assert.Equal({"2200_REFX200_AZUL_1.jpg"}, Ftp(cFTP.ftpFolder & "2200/", WebRequestMethods.Ftp.ListDirectory))
-                Assert.Contains("REFX200_AZUL_1.jpg", Ftp(cFTP.ftpFolderOficial, WebRequestMethods.Ftp.ListDirectory))
+                Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM product WHERE reference='REF2200' AND licensed_id=1 AND ncm='61091000'"))
+                Assert.Equal({"2200_REF2200_AZUL_1.jpg"}, Ftp(cFTP.ftpFolder & "2200/", WebRequestMethods.Ftp.ListDirectory))
+                Assert.Contains("REF2200_AZUL_1.jpg", Ftp(cFTP.ftpFolderOficial, WebRequestMethods.Ftp.ListDirectory))
             Finally
                 f.Dispose()
             End Try
@@ -209,9 +210,9 @@ Public Class Eldalor2SalvarTests
             Try
                 f.TabControl1.SelectedTab = f.tpgSKU
                 f.btnForcarIntegracaoProdutos.PerformClick()
-                Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM product WHERE reference='REFX201'"))
+                Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM product WHERE reference='REF2201'"))
                 f.btnForcarIntegracaoProdutos.PerformClick()
-                Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM product WHERE reference='REFX201'"))
+                Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM product WHERE reference='REF2201'"))
             Finally
                 f.Dispose()
             End Try
@@ -228,7 +229,7 @@ Public Class Eldalor2SalvarTests
                 f.btnGerarSEO.PerformClick()
                 f.btnSalvarSEO.PerformClick()
                 Assert.Equal({"Dados de SEO gerados com sucesso!", "SEO Salvo com sucesso."}, cx.Textos)
-                Assert.Contains("refx300", Escalar("SELECT palavras_chave FROM sim_ficha_analise_produto_02 WHERE id=2300"))
+                Assert.Contains("ref2300", Escalar("SELECT palavras_chave FROM sim_ficha_analise_produto_02 WHERE id=2300"))
                 Assert.Equal(f.txtNomeComplementar.Text, Escalar("SELECT nome_complemento FROM sim_ficha_analise_produto_02 WHERE id=2300"))
 
                 ' A star opens the rating dialog; the analyst picks four stars, writes and saves.
@@ -265,7 +266,7 @@ Public Class Eldalor2SalvarTests
             For Each id In {2400, 2401}
                 Dim f = AbreExistente(id)
                 Try
-                    Jpg(Path.Combine(Path.GetTempPath(), id.ToString(), id & "_REFX" & id - 2000 & "_AZUL_1.jpg"))
+                    Jpg(Path.Combine(Path.GetTempPath(), id.ToString(), id & "_REF" & id & "_AZUL_1.jpg"))
                     f.btnAtualizarFotos.PerformClick()
                 Finally
                     f.Dispose()
@@ -274,10 +275,10 @@ Public Class Eldalor2SalvarTests
             Assert.Empty(cx.Textos)
         End Using
         ' Work folder in development, final and published folders once finished.
-        Assert.Equal({"2400_REFX400_AZUL_1.jpg"}, Ftp(cFTP.ftpFolderTmp & "2400/", WebRequestMethods.Ftp.ListDirectory))
+        Assert.Equal({"2400_REF2400_AZUL_1.jpg"}, Ftp(cFTP.ftpFolderTmp & "2400/", WebRequestMethods.Ftp.ListDirectory))
         Assert.Empty(Ftp(cFTP.ftpFolder & "2400/", WebRequestMethods.Ftp.ListDirectory))
-        Assert.Equal({"2401_REFX401_AZUL_1.jpg"}, Ftp(cFTP.ftpFolder & "2401/", WebRequestMethods.Ftp.ListDirectory))
-        Assert.Contains("REFX401_AZUL_1.jpg", Ftp(cFTP.ftpFolderOficial, WebRequestMethods.Ftp.ListDirectory))
+        Assert.Equal({"2401_REF2401_AZUL_1.jpg"}, Ftp(cFTP.ftpFolder & "2401/", WebRequestMethods.Ftp.ListDirectory))
+        Assert.Contains("REF2401_AZUL_1.jpg", Ftp(cFTP.ftpFolderOficial, WebRequestMethods.Ftp.ListDirectory))
         Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM sim_fpa02_anexos WHERE fpa02_id=2401"))
     End Sub
 End Class
