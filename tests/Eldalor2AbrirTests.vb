@@ -68,6 +68,11 @@ Public Class Eldalor2AbrirTests
                 Assert.True(f.btnSalvarEldalor.Visible)
                 Assert.False(f.btnEnviarAnalise.Visible)
                 Assert.Equal(Color.FromArgb(255, 193, 179), f.txtReferencia.BackColor)
+
+                ' Leaving the category fills the empty dimensions with its defaults.
+                f.cbxCategoria.SelectedIndex = f.cbxCategoria.FindStringExact("VESTUARIO")
+                GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.cbxCategoria, {EventArgs.Empty})
+                Assert.Equal({"3.00", "30.00", "40.00", "0.300"}, {f.txtAltura.Text, f.txtLargura.Text, f.txtComprimento.Text, f.txtPeso.Text})
             Finally
                 f.Dispose()
             End Try
@@ -126,13 +131,21 @@ Public Class Eldalor2AbrirTests
             Try
                 Assert.True(File.Exists(Path.Combine(Path.GetTempPath(), "1202", "1202_REF1202_VERMELHO_2.jpg")))
                 Assert.EndsWith("1202_REF1202_VERMELHO_2.jpg", f.pbxImagem2.Tag)
-                Assert.True(f.btnSolicitarAlteracao.Visible)
                 Assert.False(f.btnSalvarEldalor.Visible)
                 Assert.True(f.txtDescricao.ReadOnly)
+                Assert.Empty(cx.Textos)
+
+                ' "Solicitar Alteração" reloads the sheet in place, keeping its tabs.
+                Dim abas = f.TabControl1.TabPages.Count
+                cx.Resposta = DialogResult.Yes
+                f.btnSolicitarAlteracao.PerformClick()
+                Assert.Equal(1, Escalar("SELECT alterar_finalizada FROM sim_ficha_analise_produto_02 WHERE id=1202"))
+                Assert.False(f.btnSolicitarAlteracao.Visible)
+                Assert.Equal(abas, f.TabControl1.TabPages.Count)
+                Assert.Equal(1, f.dtgSKUs.RowCount)
             Finally
                 f.Dispose()
             End Try
-            Assert.Empty(cx.Textos)
         End Using
     End Sub
 
@@ -154,6 +167,44 @@ Public Class Eldalor2AbrirTests
                 f.btnAdicionarSKU.PerformClick()
                 Assert.Equal(1, f.dtgSKUs.RowCount)
                 Assert.Equal("AZUL", f.pnlImagens.Controls("pbx1").Tag)
+            Finally
+                f.Dispose()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A new sheet's colour changed in the grid takes its images along (corAnteriorEdicao is set
+    ''' when the edit begins), and the remove column takes its row out.
+    ''' </summary>
+    <Fact>
+    Public Sub EditarCorLevaAsImagensERemoverTiraALinha()
+        Using cx As New Caixas(DialogResult.Yes)
+            Dim f = AbreNova()
+            Try
+                f.txtReferencia.Text = "REFCOR"
+                f.TabControl1.SelectedTab = f.tpgSKU
+                f.cbxCor.SelectedIndex = f.cbxCor.FindStringExact("AZUL")
+                f.cbxTamanho.SelectedIndex = f.cbxTamanho.FindStringExact("M")
+                f.txtEan.Text = "7891000000066"
+                f.btnAdicionarSKU.PerformClick()
+                Dim pasta = Path.Combine(New CfgFTP().caminhoPadrao, "0")
+                File.WriteAllText(Path.Combine(pasta, "0_REFCOR_AZUL_1.jpg"), "x")
+
+                f.dtgSKUs.CurrentCell = f.dtgSKUs(f.cCor.Index, 0)
+                f.dtgSKUs.BeginEdit(False)
+                Dim combo = CType(f.dtgSKUs.EditingControl, ComboBox)
+                combo.SelectedIndex = combo.FindStringExact("PRETO")
+                f.dtgSKUs.EndEdit()
+
+                Assert.IsType(Of MeuItemData)(f.dtgSKUs(f.cCor.Index, 0).Value)
+                Assert.Equal("PRETO", f.dtgSKUs(f.cCor.Index, 0).Value.ToString())
+                Assert.True(File.Exists(Path.Combine(pasta, "0_REFCOR_PRETO_1.jpg")))
+                Assert.False(File.Exists(Path.Combine(pasta, "0_REFCOR_AZUL_1.jpg")))
+
+                Dim clique = GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                clique.Invoke(f.dtgSKUs, {New DataGridViewCellEventArgs(f.cRemover.Index, 0)})
+                Assert.Equal(0, f.dtgSKUs.RowCount)
             Finally
                 f.Dispose()
             End Try
