@@ -250,9 +250,6 @@ Partial Public Class frmELDALOR2
         If faseEldalor = 4 Then funcao = "CARREGA FINALIZADA"
     End Sub
 
-    Private Sub salvarEldalor()
-    End Sub
-
     ''' <summary>
     ''' Fills height, width, length and weight that are still empty with the defaults for the chosen
     ''' category, subcategory, type and division. Nothing is done until a category is chosen.
@@ -301,9 +298,6 @@ Partial Public Class frmELDALOR2
                 End Using
             End Using
         End Using
-    End Sub
-
-    Private Sub gerarProduct(cnn As NpgsqlConnection)
     End Sub
 
     ''' <summary>
