@@ -201,7 +201,7 @@ Partial Public Class frmELDALOR2
         If txtObsComercial.Text <> "" Then adicionaConferencia("COMERCIAL", cbxEspecificoFranquias.Text, txtObsComercial.Text)
         If txtMkpObservacao.Text <> "" Then adicionaConferencia("MARKETPLACE", "", txtMkpObservacao.Text)
 
-        ' Buttons without a handler (btnInclusao, btnExcluir) stay hidden.
+        ' btnExcluir has no handler and stays hidden.
         Select Case faseEldalor
             Case 1, 5
                 btnSalvarEldalor.Visible = True
@@ -221,6 +221,7 @@ Partial Public Class frmELDALOR2
                 btnFotosVTEX.Visible = permissaoAnalise
             Case 7
                 btnForcarIntegracaoProdutos.Visible = permissaoAnalise
+                btnInclusao.Visible = permissaoAnalise
         End Select
 
         ' In analysis each sector answers its own page.

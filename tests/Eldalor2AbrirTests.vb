@@ -54,7 +54,7 @@ Public Class Eldalor2AbrirTests
 
     <Fact>
     Public Sub NovaAbreEmFase1ComAsListasDoLicenciado()
-        Executar("INSERT INTO sim_ficha_analise_produto_01 (id, licensed_id, fase, status) VALUES (1001,1,4,2),(1002,1,1,1)")
+        Executar("DELETE FROM sim_ficha_analise_produto_01; INSERT INTO sim_ficha_analise_produto_01 (id, licensed_id, fase, status) VALUES (1001,1,4,2),(1002,1,1,1)")
         Using cx As New Caixas()
             Dim f = AbreNova()
             Try

@@ -195,8 +195,7 @@ Public Class Eldalor2SalvarTests
             Dim f = AbreExistente(2200)
             Try
                 Jpg(Path.Combine(Path.GetTempPath(), "2200", "2200_REF2200_AZUL_1.jpg"))
-                ' carregaELDALOR keeps the button hidden; in phase 7 it is the analyst's.
-                f.btnInclusao.Visible = True
+                Assert.True(f.btnInclusao.Visible)
                 f.btnInclusao.PerformClick()
                 Assert.Equal("4|2", Escalar("SELECT concat_ws('|', fase, status) FROM sim_ficha_analise_produto_02 WHERE id=2200"))
                 Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM product WHERE reference='REF2200' AND licensed_id=1 AND ncm='61091000'"))
