@@ -1,3 +1,5 @@
+Imports System.IO
+Imports System.Net
 Imports System.Reflection
 Imports Npgsql
 
@@ -74,5 +76,39 @@ Public Module Programa
         Dim forms = meuProjeto.GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
         Return forms.GetType().GetProperty(GetType(T).Name).GetValue(forms)
     End Function
+
+    ''' <summary>An existing ELDALOR 2 sheet of licensee 1, opened as the sheet list opens it.</summary>
+    Public Function AbreEldalor2(id As Integer) As frmELDALOR2
+        Padrao(Of frmELDALOR2)().Dispose()
+        Dim f = Padrao(Of frmELDALOR2)()
+        f.idEldalor2 = id
+        f.licensed_id = 1
+        f.usuarioLogadoID = 1
+        f.Show()
+        Return f
+    End Function
+
+    ''' <summary>A small JPEG file (its folder is made).</summary>
+    Public Sub Jpg(arquivo As String)
+        Directory.CreateDirectory(Path.GetDirectoryName(arquivo))
+        Using bmp As New Drawing.Bitmap(20, 20)
+            bmp.Save(arquivo, Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+    End Sub
+
+    ''' <summary>A small JPEG put on the FTP server in pasta (ending in "/"), which is made if missing.</summary>
+    Public Sub EnviaFtp(pasta As String, nome As String)
+        Dim cFTP As New CfgFTP
+        Try
+            Dim mkd = CType(WebRequest.Create(cFTP.ftp & pasta), FtpWebRequest)
+            mkd.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
+            mkd.Method = WebRequestMethods.Ftp.MakeDirectory
+            mkd.GetResponse().Close()
+        Catch ex As WebException
+        End Try
+        Dim arquivo = Path.Combine(Path.GetTempPath(), nome)
+        Jpg(arquivo)
+        My.Computer.Network.UploadFile(arquivo, cFTP.ftp & pasta & nome, cFTP.ftpLogin, cFTP.ftpPass)
+    End Sub
 
 End Module

@@ -25,33 +25,6 @@ Public Class Eldalor2AbrirTests
         Return Padrao(Of frmELDALOR2)()
     End Function
 
-    ''' <summary>An existing sheet, opened as the sheet list opens it.</summary>
-    Private Function AbreExistente(id As Integer) As frmELDALOR2
-        Dim f = Padrao(Of frmELDALOR2)()
-        f.Dispose()
-        f = Padrao(Of frmELDALOR2)()
-        f.idEldalor2 = id
-        f.licensed_id = 1
-        f.usuarioLogadoID = 1
-        f.Show()
-        Return f
-    End Function
-
-    Private Sub EnviaFtp(pasta As String, id As Integer, nome As String)
-        Try
-            Dim mkd = CType(WebRequest.Create(cFTP.ftp & pasta & id), FtpWebRequest)
-            mkd.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
-            mkd.Method = WebRequestMethods.Ftp.MakeDirectory
-            mkd.GetResponse().Close()
-        Catch ex As WebException
-        End Try
-        Dim arquivo = Path.Combine(Path.GetTempPath(), nome)
-        Using bmp As New Bitmap(20, 20)
-            bmp.Save(arquivo, Imaging.ImageFormat.Jpeg)
-        End Using
-        My.Computer.Network.UploadFile(arquivo, cFTP.ftp & pasta & id & "/" & nome, cFTP.ftpLogin, cFTP.ftpPass)
-    End Sub
-
     <Fact>
     Public Sub NovaAbreEmFase1ComAsListasDoLicenciado()
         Executar("DELETE FROM sim_ficha_analise_produto_01; INSERT INTO sim_ficha_analise_produto_01 (id, licensed_id, fase, status) VALUES (1001,1,4,2),(1002,1,1,1)")
@@ -85,7 +58,7 @@ Public Class Eldalor2AbrirTests
                  "VALUES (1101, 1, 1, 'REF1101', 'Camiseta teste', '61091000', 1, 1, 2, 2, '2025-03-04', true, 'ok', 'CAMISAS')")
         Executar("INSERT INTO sim_fpa02_produto (ficha02_id, referencia, ean, color_id, size_id) VALUES (1101,'REF1101','7891000000011',3,2),(1101,'REF1101','7891000000028',1,3)")
         Using cx As New Caixas()
-            Dim f = AbreExistente(1101)
+            Dim f = AbreEldalor2(1101)
             Try
                 Assert.Equal("1101", f.txtIDEldalor2.Text)
                 Assert.Equal("1-DESENVOLVIMENTO", f.cbxFase.Text)
@@ -113,10 +86,10 @@ Public Class Eldalor2AbrirTests
     Public Sub ImagensChegamDoFtpNaPastaLocal()
         Executar("INSERT INTO sim_ficha_analise_produto_02 (id, licensed_id, fase, referencia) VALUES (1201, 1, 1, 'REF1201'), (1202, 1, 4, 'REF1202')")
         Executar("INSERT INTO sim_fpa02_produto (ficha02_id, referencia, ean, color_id, size_id) VALUES (1201,'REF1201','7891000000035',3,2),(1202,'REF1202','7891000000042',4,2)")
-        EnviaFtp(cFTP.ftpFolderTmp, 1201, "1201_REF1201_AZUL_1.jpg")
-        EnviaFtp(cFTP.ftpFolder, 1202, "1202_REF1202_VERMELHO_2.jpg")
+        EnviaFtp(cFTP.ftpFolderTmp & "1201/", "1201_REF1201_AZUL_1.jpg")
+        EnviaFtp(cFTP.ftpFolder & "1202/", "1202_REF1202_VERMELHO_2.jpg")
         Using cx As New Caixas()
-            Dim f = AbreExistente(1201)
+            Dim f = AbreEldalor2(1201)
             Try
                 Assert.True(File.Exists(Path.Combine(Path.GetTempPath(), "1201", "1201_REF1201_AZUL_1.jpg")))
                 Assert.Equal("AZUL", f.pnlImagens.Controls("pbx1").Tag)
@@ -127,7 +100,7 @@ Public Class Eldalor2AbrirTests
             End Try
 
             ' A finalised sheet takes its images from the final folder, and its fields are locked.
-            f = AbreExistente(1202)
+            f = AbreEldalor2(1202)
             Try
                 Assert.True(File.Exists(Path.Combine(Path.GetTempPath(), "1202", "1202_REF1202_VERMELHO_2.jpg")))
                 Assert.EndsWith("1202_REF1202_VERMELHO_2.jpg", f.pbxImagem2.Tag)

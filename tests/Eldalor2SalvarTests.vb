@@ -17,17 +17,6 @@ Public Class Eldalor2SalvarTests
         Executar("DELETE FROM product WHERE ean LIKE '78920000%'")
     End Sub
 
-    Private Function AbreExistente(id As Integer) As frmELDALOR2
-        Dim f = Padrao(Of frmELDALOR2)()
-        f.Dispose()
-        f = Padrao(Of frmELDALOR2)()
-        f.idEldalor2 = id
-        f.licensed_id = 1
-        f.usuarioLogadoID = 1
-        f.Show()
-        Return f
-    End Function
-
     ''' <summary>A complete sheet (licensee 1, one image per colour is its rule) with two SKUs in AZUL.</summary>
     Private Sub InsereFicha(id As Integer, fase As Integer, Optional status As Integer = 1, Optional ncm As String = "61091000")
         Executar("INSERT INTO sim_ficha_analise_produto_02 (id, licensed_id, fase, status, referencia, descricao, release, caracteristicas_produto, ncm, ipi, preco_sell_in, preco_sell_out, " &
@@ -44,13 +33,6 @@ Public Class Eldalor2SalvarTests
         Dim soma = base.Select(Function(c, i) Val(c) * If(i Mod 2 = 0, 1, 3)).Sum()
         Return base & (10 - soma Mod 10) Mod 10
     End Function
-
-    Private Sub Jpg(arquivo As String)
-        Directory.CreateDirectory(Path.GetDirectoryName(arquivo))
-        Using bmp As New Bitmap(20, 20)
-            bmp.Save(arquivo, Imaging.ImageFormat.Jpeg)
-        End Using
-    End Sub
 
     Private Function Ftp(pasta As String, metodo As String) As String()
         Dim req = CType(WebRequest.Create(cFTP.ftp & pasta), FtpWebRequest)
@@ -136,7 +118,7 @@ Public Class Eldalor2SalvarTests
         Jpg(Path.Combine(Path.GetTempPath(), "2100_REF2100_AZUL_1.jpg"))
         My.Computer.Network.UploadFile(Path.Combine(Path.GetTempPath(), "2100_REF2100_AZUL_1.jpg"), cFTP.ftp & cFTP.ftpFolderTmp & "2100/2100_REF2100_AZUL_1.jpg", cFTP.ftpLogin, cFTP.ftpPass)
         Using cx As New Caixas()
-            Dim f = AbreExistente(2100)
+            Dim f = AbreEldalor2(2100)
             Try
                 ' validacoes stops a sheet with a missing field.
                 f.btnEnviarAnalise.PerformClick()
@@ -173,7 +155,7 @@ Public Class Eldalor2SalvarTests
         InsereFicha(2111, 3)
         Using cx As New Caixas()
             For Each caso In {(2110, "btnEnviarCorrecao", 5), (2111, "btnReprovar", 6)}
-                Dim f = AbreExistente(caso.Item1)
+                Dim f = AbreEldalor2(caso.Item1)
                 Try
                     CType(f.Controls.Find(caso.Item2, True).Single(), Button).PerformClick()
                     Assert.Equal(caso.Item3, Escalar("SELECT fase FROM sim_ficha_analise_produto_02 WHERE id=@p0", caso.Item1))
@@ -192,7 +174,7 @@ Public Class Eldalor2SalvarTests
         Executar("UPDATE sim_fpa02_produto SET possuiprodutogerado=true WHERE ficha02_id=2201")
         LimpaFtp(2200)
         Using cx As New Caixas()
-            Dim f = AbreExistente(2200)
+            Dim f = AbreEldalor2(2200)
             Try
                 Jpg(Path.Combine(Path.GetTempPath(), "2200", "2200_REF2200_AZUL_1.jpg"))
                 Assert.True(f.btnInclusao.Visible)
@@ -205,7 +187,7 @@ Public Class Eldalor2SalvarTests
                 f.Dispose()
             End Try
 
-            f = AbreExistente(2201)
+            f = AbreEldalor2(2201)
             Try
                 f.TabControl1.SelectedTab = f.tpgSKU
                 f.btnForcarIntegracaoProdutos.PerformClick()
@@ -222,7 +204,7 @@ Public Class Eldalor2SalvarTests
     Public Sub SeoClassificacaoESolicitacaoDeAlteracaoSaoGravados()
         InsereFicha(2300, 4, 2)
         Using cx As New Caixas(DialogResult.Yes)
-            Dim f = AbreExistente(2300)
+            Dim f = AbreEldalor2(2300)
             Try
                 f.TabControl1.SelectedTab = f.tpgVitrine
                 f.btnGerarSEO.PerformClick()
@@ -263,7 +245,7 @@ Public Class Eldalor2SalvarTests
         LimpaFtp(2401)
         Using cx As New Caixas()
             For Each id In {2400, 2401}
-                Dim f = AbreExistente(id)
+                Dim f = AbreEldalor2(id)
                 Try
                     Jpg(Path.Combine(Path.GetTempPath(), id.ToString(), id & "_REF" & id & "_AZUL_1.jpg"))
                     f.btnAtualizarFotos.PerformClick()

@@ -33,21 +33,6 @@ Public Class FotosVtexTests
         End Using
     End Sub
 
-    Private Sub EnviaFtp(pasta As String, nome As String)
-        Try
-            Dim mkd = CType(WebRequest.Create(cFTP.ftp & pasta), FtpWebRequest)
-            mkd.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
-            mkd.Method = WebRequestMethods.Ftp.MakeDirectory
-            mkd.GetResponse().Close()
-        Catch ex As WebException
-        End Try
-        Dim arquivo = Path.Combine(Path.GetTempPath(), nome)
-        Using bmp As New Bitmap(20, 20)
-            bmp.Save(arquivo, Imaging.ImageFormat.Jpeg)
-        End Using
-        My.Computer.Network.UploadFile(arquivo, cFTP.ftp & pasta & nome, cFTP.ftpLogin, cFTP.ftpPass)
-    End Sub
-
     Private Function Catalogo() As WebClient
         Dim wc As New WebClient With {.Encoding = System.Text.Encoding.UTF8}
         wc.Headers.Add("X-VTEX-API-AppKey", cVtex.appKey)
@@ -71,13 +56,7 @@ Public Class FotosVtexTests
         Executar("INSERT INTO sim_fpa02_produto (ficha02_id, referencia, ean, color_id, size_id) VALUES " &
                  "(@p0,@p1,'7893000000010',3,1),(@p0,@p1,'7893000000027',3,2),(@p0,@p1,'7893000000034',1,1)", id, referencia)
         Using cx As New Caixas(DialogResult.Yes)
-            Dim f = Padrao(Of frmELDALOR2)()
-            f.Dispose()
-            f = Padrao(Of frmELDALOR2)()
-            f.idEldalor2 = id
-            f.licensed_id = 1
-            f.usuarioLogadoID = 1
-            f.Show()
+            Dim f = AbreEldalor2(id)
             Try
                 Assert.True(f.btnFotosVTEX.Visible)
                 f.btnFotosVTEX.PerformClick()
