@@ -234,17 +234,21 @@ Partial Public Class frmELDALOR2
 
         If faseEldalor = 1 Or faseEldalor = 5 Then
             txtReferencia.Enabled = Not isAgrupada
-            txtEan.ReadOnly = False
-            txtDescricaoSKU.ReadOnly = False
-            txtReleaseSKU.ReadOnly = False
-            cbxCor.Enabled = True
-            cbxTamanho.Enabled = True
             If faseEldalor = 5 Then carregaCorrecoes()
         Else
             ' Phase 7 still fixes SKU rows (carregaSKUs leaves them editable).
             bloqueiaCampos(faseEldalor = 7)
             ' Analysts may still replace images and send them with "Fotos FTP".
             If Not permissaoAnalise Then bloqueiaImagens()
+        End If
+
+        ' A finalised sheet takes new SKUs too (btnAdicionarSKU_Click, then phase 7 on saving).
+        If faseEldalor = 1 Or faseEldalor = 4 Or faseEldalor = 5 Then
+            txtEan.ReadOnly = False
+            txtDescricaoSKU.ReadOnly = False
+            txtReleaseSKU.ReadOnly = False
+            cbxCor.Enabled = True
+            cbxTamanho.Enabled = True
         End If
 
         ' A finalised sheet's images are in the final folder.

@@ -400,10 +400,9 @@ Partial Public Class frmELDALOR2
     End Sub
     Public Sub frmELDALOR_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
+            ' Handled: Mono's editable combo would hand the same key on once more.
+            e.Handled = True
             If MsgBox("Deseja sair da ELDALOR?", MsgBoxStyle.OkCancel, "ELDALOR 2") = MsgBoxResult.Ok Then
-                ' The closing handler is called directly with Nothing as its event argument, so it
-                ' must not rely on e on this path.
-                frmELDALOR2_FormClosing(sender, Nothing)
                 Close()
             End If
         End If

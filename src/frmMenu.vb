@@ -108,6 +108,9 @@ Public Class frmMenu
         ' The designer adds no child controls, so nothing designer-made is lost.
         Me.Controls.Clear()
 
+        ' Mono maximizes no FixedSingle form: the designer's Maximized takes the working area here.
+        If WindowState = FormWindowState.Maximized And Height < Screen.FromControl(Me).WorkingArea.Height Then Bounds = Screen.FromControl(Me).WorkingArea
+
         ' The Monta routines move these values and raise maiorY. Resetting them here keeps a
         ' reload from starting lower on the form than the first load did.
         xInicialEldalor1 = 40

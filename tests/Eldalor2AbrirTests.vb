@@ -95,6 +95,13 @@ Public Class Eldalor2AbrirTests
                 Assert.Equal("AZUL", f.pnlImagens.Controls("pbx1").Tag)
                 Assert.EndsWith("1201_REF1201_AZUL_1.jpg", f.pbxImagem1.Tag)
                 Assert.Equal("SEM IMAGEM", f.pbxImagem2.Tag)
+
+                ' Esc, then OK and not Yes: the sheet stays open with its images.
+                f.frmELDALOR_KeyDown(f, New KeyEventArgs(Keys.Escape))
+                Assert.Equal(2, cx.Textos.Count)
+                Assert.True(f.Visible)
+                Assert.Equal(20, f.pbxImagem1.Image.Width)
+                cx.Textos.Clear()
             Finally
                 f.Dispose()
             End Try

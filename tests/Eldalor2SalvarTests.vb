@@ -168,19 +168,37 @@ Public Class Eldalor2SalvarTests
 
     <Fact>
     Public Sub FinalizarInclusaoEForcarEnvioGeramProdutos()
-        InsereFicha(2200, 7, 2)
+        InsereFicha(2200, 4, 2)
         InsereFicha(2201, 7, 2)
         ' Flags say generated, but the products are missing: "Forçar Envio SIM" resets and generates.
         Executar("UPDATE sim_fpa02_produto SET possuiprodutogerado=true WHERE ficha02_id=2201")
         LimpaFtp(2200)
         Using cx As New Caixas()
+            ' A finalised sheet takes a new SKU: saving puts it in phase 7 (Em Inclusão).
             Dim f = AbreEldalor2(2200)
+            Try
+                f.TabControl1.SelectedTab = f.tpgSKU
+                Assert.False(f.txtEan.ReadOnly)
+                Assert.True(f.cbxCor.Enabled And f.cbxTamanho.Enabled)
+                f.cbxCor.SelectedIndex = f.cbxCor.FindStringExact("AZUL")
+                f.cbxTamanho.SelectedIndex = f.cbxTamanho.FindStringExact("G")
+                f.txtEan.Text = Ean(2200, 3)
+                f.btnAdicionarSKU.PerformClick()
+                f.btnSalvarEldalor.PerformClick()
+                Assert.Equal("7|2", Escalar("SELECT concat_ws('|', fase, status) FROM sim_ficha_analise_produto_02 WHERE id=2200"))
+                Assert.Equal(3L, Escalar("SELECT COUNT(*) FROM sim_fpa02_produto WHERE ficha02_id=2200"))
+            Finally
+                f.Dispose()
+            End Try
+
+            f = AbreEldalor2(2200)
             Try
                 Jpg(Path.Combine(Path.GetTempPath(), "2200", "2200_REF2200_AZUL_1.jpg"))
                 Assert.True(f.btnInclusao.Visible)
                 f.btnInclusao.PerformClick()
                 Assert.Equal("4|2", Escalar("SELECT concat_ws('|', fase, status) FROM sim_ficha_analise_produto_02 WHERE id=2200"))
-                Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM product WHERE reference='REF2200' AND licensed_id=1 AND ncm='61091000'"))
+                Assert.Equal(3L, Escalar("SELECT COUNT(*) FROM product WHERE reference='REF2200' AND licensed_id=1 AND ncm='61091000'"))
+                Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM product WHERE ean=@p0 AND size_id=3", Ean(2200, 3)))
                 Assert.Equal({"2200_REF2200_AZUL_1.jpg"}, Ftp(cFTP.ftpFolder & "2200/", WebRequestMethods.Ftp.ListDirectory))
                 Assert.Contains("REF2200_AZUL_1.jpg", Ftp(cFTP.ftpFolderOficial, WebRequestMethods.Ftp.ListDirectory))
             Finally
