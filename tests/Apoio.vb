@@ -88,6 +88,15 @@ Public Module Programa
         Return f
     End Function
 
+    ''' <summary>One SKU chosen on the SKUs tab and added with "Adicionar SKU".</summary>
+    Public Sub AdicionaSku(f As frmELDALOR2, cor As String, tamanho As String, ean As String)
+        f.TabControl1.SelectedTab = f.tpgSKU
+        f.cbxCor.SelectedIndex = f.cbxCor.FindStringExact(cor)
+        f.cbxTamanho.SelectedIndex = f.cbxTamanho.FindStringExact(tamanho)
+        f.txtEan.Text = ean
+        f.btnAdicionarSKU.PerformClick()
+    End Sub
+
     ''' <summary>A small JPEG file (its folder is made).</summary>
     Public Sub Jpg(arquivo As String)
         Directory.CreateDirectory(Path.GetDirectoryName(arquivo))

@@ -135,16 +135,11 @@ Public Class Eldalor2AbrirTests
             Dim f = AbreNova()
             Try
                 f.txtReferencia.Text = "REFNOVA"
-                f.TabControl1.SelectedTab = f.tpgSKU
-                f.cbxCor.SelectedIndex = f.cbxCor.FindStringExact("AZUL")
-                f.cbxTamanho.SelectedIndex = f.cbxTamanho.FindStringExact("M")
-                f.txtEan.Text = "78910000000A5"
-                f.btnAdicionarSKU.PerformClick()
+                AdicionaSku(f, "AZUL", "M", "78910000000A5")
                 Assert.Equal({"Ean inválido."}, cx.Textos)
                 Assert.Equal(0, f.dtgSKUs.RowCount)
 
-                f.txtEan.Text = "7891000000059"
-                f.btnAdicionarSKU.PerformClick()
+                AdicionaSku(f, "AZUL", "M", "7891000000059")
                 Assert.Equal(1, f.dtgSKUs.RowCount)
                 Assert.Equal("AZUL", f.pnlImagens.Controls("pbx1").Tag)
             Finally
@@ -163,11 +158,7 @@ Public Class Eldalor2AbrirTests
             Dim f = AbreNova()
             Try
                 f.txtReferencia.Text = "REFCOR"
-                f.TabControl1.SelectedTab = f.tpgSKU
-                f.cbxCor.SelectedIndex = f.cbxCor.FindStringExact("AZUL")
-                f.cbxTamanho.SelectedIndex = f.cbxTamanho.FindStringExact("M")
-                f.txtEan.Text = "7891000000066"
-                f.btnAdicionarSKU.PerformClick()
+                AdicionaSku(f, "AZUL", "M", "7891000000066")
                 Dim pasta = Path.Combine(New CfgFTP().caminhoPadrao, "0")
                 File.WriteAllText(Path.Combine(pasta, "0_REFCOR_AZUL_1.jpg"), "x")
 

@@ -82,13 +82,8 @@ Public Class Eldalor2SalvarTests
                 f.cbxCategoria.SelectedIndex = f.cbxCategoria.FindStringExact("VESTUARIO")
                 f.carregaSubCategoria("CAMISETA")
                 f.cbxColecao.SelectedIndex = 0
-                f.TabControl1.SelectedTab = f.tpgSKU
-                f.cbxCor.SelectedIndex = f.cbxCor.FindStringExact("PRETO")
-                For Each tamanho In {"P", "M"}
-                    f.cbxTamanho.SelectedIndex = f.cbxTamanho.FindStringExact(tamanho)
-                    f.txtEan.Text = If(tamanho = "P", "7892000000011", "7892000000028")
-                    f.btnAdicionarSKU.PerformClick()
-                Next
+                AdicionaSku(f, "PRETO", "P", "7892000000011")
+                AdicionaSku(f, "PRETO", "M", "7892000000028")
                 ' The image a user adds to slot 1 of PRETO, in the new sheet's folder (sheet 0).
                 Jpg(Path.Combine(cFTP.caminhoImagensEldalorCfg & "0", "0_NOVA2001_PRETO_1.jpg"))
 
@@ -177,13 +172,9 @@ Public Class Eldalor2SalvarTests
             ' A finalised sheet takes a new SKU: saving puts it in phase 7 (Em Inclusão).
             Dim f = AbreEldalor2(2200)
             Try
-                f.TabControl1.SelectedTab = f.tpgSKU
                 Assert.False(f.txtEan.ReadOnly)
                 Assert.True(f.cbxCor.Enabled And f.cbxTamanho.Enabled)
-                f.cbxCor.SelectedIndex = f.cbxCor.FindStringExact("AZUL")
-                f.cbxTamanho.SelectedIndex = f.cbxTamanho.FindStringExact("G")
-                f.txtEan.Text = Ean(2200, 3)
-                f.btnAdicionarSKU.PerformClick()
+                AdicionaSku(f, "AZUL", "G", Ean(2200, 3))
                 f.btnSalvarEldalor.PerformClick()
                 Assert.Equal("7|2", Escalar("SELECT concat_ws('|', fase, status) FROM sim_ficha_analise_produto_02 WHERE id=2200"))
                 Assert.Equal(3L, Escalar("SELECT COUNT(*) FROM sim_fpa02_produto WHERE ficha02_id=2200"))
