@@ -91,7 +91,7 @@ Public Class frmMenu
         ' Registry errors are swallowed so the dashboard still builds; strOn then keeps the value
         ' it held when the error was raised.
         Try
-            If strOn = My.Computer.Registry.CurrentUser.GetValue("RecarregarEldalor") Is Nothing Then
+            If My.Computer.Registry.CurrentUser.GetValue("RecarregarEldalor") Is Nothing Then
                 My.Computer.Registry.CurrentUser.CreateSubKey("RecarregarEldalor")
                 My.Computer.Registry.CurrentUser.SetValue("RecarregarEldalor", "False")
             End If
@@ -104,8 +104,15 @@ Public Class frmMenu
 
 
         ' Load also runs from the refresh icon and from autoRefresh, so every dynamic control is
-        ' removed first. Without this, each reload would stack a second dashboard on the first.
-        ' The designer adds no child controls, so nothing designer-made is lost.
+        ' removed first, and disposed with the fonts it was given. Without this, each reload would
+        ' stack a second dashboard on the first. The designer adds no child controls, so nothing
+        ' designer-made is lost.
+        For Each c As Control In Me.Controls.Cast(Of Control).ToList()
+            For Each x As Control In c.Controls.Cast(Of Control).Concat({c}).ToList()
+                If x.Font IsNot Me.Font Then x.Font.Dispose()
+            Next
+            c.Dispose()
+        Next
         Me.Controls.Clear()
 
         ' Mono maximizes no FixedSingle form: the designer's Maximized takes the working area here.
@@ -149,6 +156,7 @@ Public Class frmMenu
             MsgBox("A versão da sua aplicação da ELDALOR está desatualizada." & vbCrLf &
                    "Entre em contato com o suporte.", MsgBoxStyle.Critical)
             Application.Exit()
+            Exit Sub
         End If
 
         ' Must run before any count query or tile. It fills listaLicenciados, which every IN (...)

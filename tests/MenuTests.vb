@@ -26,9 +26,13 @@ Public Class MenuTests
 
         Dim menu As New frmMenu()
         menu.strUsuarioLogadoID = 1
+        Dim anterior As Control = Nothing
         Try
             For vez = 1 To 2
                 If vez = 1 Then menu.Show() Else menu.autoRefresh()
+                ' A refresh disposes the dashboard it replaces.
+                If anterior IsNot Nothing Then Assert.True(anterior.IsDisposed)
+                anterior = menu.Controls(0)
                 Assert.Equal("2", Contagem(menu, "Em Análise"))
                 Assert.Equal("1", Contagem(menu, "Em Aprovação"))
                 Assert.Equal("1", Contagem(menu, "Em Inclusão"))
