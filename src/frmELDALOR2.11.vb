@@ -204,6 +204,7 @@ Partial Public Class frmELDALOR2
             requestDir.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
             requestDir.Method = WebRequestMethods.Ftp.MakeDirectory
             Dim responseDir As FtpWebResponse = requestDir.GetResponse
+            responseDir.Close()
             pasta_nova = True
         Catch ex As Exception
 
@@ -223,6 +224,7 @@ Partial Public Class frmELDALOR2
                 sub_dirs.Add(linha)
                 linha = streamReader.ReadLine
             End While
+            streamReader.Close()
             'Exclui os arquivos da pasta - faz como nova prática para evitar que fica acumulando arquivos
             ' Lista concreta com os arquivos
             Dim arquivos As List(Of String) = New List(Of String)
@@ -239,6 +241,7 @@ Partial Public Class frmELDALOR2
                     ftpReq.UsePassive = False
                 End If
                 Dim response As FtpWebResponse = ftpReq.GetResponse
+                response.Close()
             Next
 
             'publica novas imagens no ftp

@@ -26,6 +26,7 @@ Partial Public Class frmELDALOR2
                 makeDir.Method = "MKD"
                 ' Any MKD failure is ignored, and the listing below still runs.
                 Dim ftpResponse As FtpWebResponse = DirectCast(makeDir.GetResponse, FtpWebResponse)
+                ftpResponse.Close()
             Catch ex As Exception
             End Try
         End If
@@ -54,6 +55,7 @@ Partial Public Class frmELDALOR2
                 archiveList.Add(linha)
                 linha = streamR.ReadLine
             Loop
+            streamR.Close()
             ' Starting at 1 means a value of 1 after the loop shows nothing was downloaded. For
             ' example, three files leave contar at 4.
             Dim contar As Int32 = 1
@@ -78,6 +80,7 @@ Partial Public Class frmELDALOR2
                         archiveList.Add(linha)
                         linha = streamR.ReadLine
                     Loop
+                    streamR.Close()
                     For Each archive As Object In archiveList
                         Dim destino As String = caminhoLocal(CStr(archive))
                         If destino Is Nothing Then Continue For
