@@ -409,6 +409,7 @@ Partial Public Class frmELDALOR2
             requestPasta.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
             requestPasta.Method = WebRequestMethods.Ftp.MakeDirectory
             Dim responsePasta As FtpWebResponse = CType(requestPasta.GetResponse(), FtpWebResponse)
+            responsePasta.Close()
         Catch ex As Exception
 
         End Try
@@ -419,6 +420,7 @@ Partial Public Class frmELDALOR2
             requestLog.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
             requestLog.Method = WebRequestMethods.Ftp.MakeDirectory
             Dim responseLog As FtpWebResponse = CType(requestLog.GetResponse(), FtpWebResponse)
+            responseLog.Close()
         Catch ex As Exception
 
         End Try
@@ -443,6 +445,7 @@ Partial Public Class frmELDALOR2
                 objReader.Add(linha)
                 linha = reader.ReadLine()
             Loop
+            reader.Close()
 
             Dim cont As Integer = 1
 
