@@ -57,14 +57,16 @@ Partial Public Class frmELDALOR2
             For Each IMG In files
                 Try
                     If IMG.FullName Like "*" & zzzz & "*" Then
-                        enc = True
                         ' The pixels are copied into a new Bitmap and the stream is closed, so the
-                        ' jpg is not locked and DragDrops can rename it.
-                        Dim fsNoLock As New FileStream(IMG.FullName, FileMode.Open, FileAccess.Read)
-                        Dim bmpNoLock As New Bitmap(Image.FromStream(fsNoLock))
-                        pictBox.Image = bmpNoLock
+                        ' jpg is not locked and DragDrops can rename it. A file that does not load
+                        ' leaves enc False, so the slot gets "SEM IMAGEM".
+                        Using fsNoLock As New FileStream(IMG.FullName, FileMode.Open, FileAccess.Read)
+                            Using imgNoLock As Image = Image.FromStream(fsNoLock)
+                                pictBox.Image = New Bitmap(imgNoLock)
+                            End Using
+                        End Using
+                        enc = True
                         pictBox.Tag = IMG.FullName
-                        fsNoLock.Close()
                         Exit For
                     End If
                 Catch ex As Exception
