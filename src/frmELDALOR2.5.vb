@@ -386,10 +386,6 @@ Partial Public Class frmELDALOR2
             End Using
         End If
 
-        If Not pbx.Image Is Nothing Then
-            pbx.Image.Dispose()
-            pbx.Image = Nothing
-        End If
         Dim caminhoArquivo As String = RetornaCaminhoArquivo()
         If caminhoArquivo = "" Then
             Exit Sub
@@ -403,8 +399,10 @@ Partial Public Class frmELDALOR2
             Dim imagem As Image
             imagem = Image.FromFile(caminhoArquivo)
             If Not Imaging.ImageFormat.Jpeg.Equals(imagem.RawFormat) Then
+                imagem.Dispose()
                 MsgBox("O arquivo deve estar no formato jpg.", MsgBoxStyle.Critical, "Erro")
             Else
+                imagem.Dispose()
                 Dim ext As String
                 ' The last three characters must be "JPG" in any case, on top of the content check
                 ' above, so a real JPEG named ".jpeg" is refused.
@@ -418,9 +416,11 @@ Partial Public Class frmELDALOR2
                     ' The copy takes the display's resolution (none under Mono), so the file's is
                     ' carried over for the dpi check below.
                     bmp.SetResolution(original.HorizontalResolution, original.VerticalResolution)
+                    original.Dispose()
                     fs.Close()
                     If Not bmp.Height = 1000 Or Not bmp.Width = 1000 Then
                         MsgBox("A imagem deve possuir dimensões 1000x1000.")
+                        bmp.Dispose()
                         Exit Sub
                     End If
 
@@ -428,10 +428,18 @@ Partial Public Class frmELDALOR2
                     ' metadata, and the pixels stay 1000x1000.
                     If bmp.HorizontalResolution < 72 Or bmp.VerticalResolution < 72 Then
                         MsgBox("A imagem deve possuir resolução de 72 dpi.")
+                        bmp.Dispose()
                         Exit Sub
                     ElseIf bmp.HorizontalResolution > 72 Or bmp.VerticalResolution > 72 Then
                         MsgBox("A imagem possui resolução superior a 72 dpi e está sendo redimensionada", MsgBoxStyle.Information)
                         bmp.SetResolution(72, 72)
+                    End If
+
+                    ' The slot's image is let go only now that it is replaced, so a cancelled or
+                    ' refused choice leaves it shown.
+                    If Not pbx.Image Is Nothing Then
+                        pbx.Image.Dispose()
+                        pbx.Image = Nothing
                     End If
 
                     ' The file name is id_reference_colour_position.jpg, e.g. id 12, reference
@@ -440,6 +448,7 @@ Partial Public Class frmELDALOR2
                     ' above.
                     ' GDI+ takes the path as it is (Mono maps no "\" here); "/" works on both.
                     bmp.Save(cFTP.pastatemp & idEldalor2 & "/" & idEldalor2 & "_" & referenciaSelecionada & "_" & corSelecionada & "_" & posicao & ".jpg", Imaging.ImageFormat.Jpeg)
+                    bmp.Dispose()
 
                     liberaImagens()
                     ' carregaImagensCores selects the first colour, so the current colour and, in
