@@ -74,6 +74,8 @@ Public Class Eldalor2AbrirTests
                 Assert.False(f.txtTipoView.Visible)
                 Assert.Equal({"7891000000011|AZUL|M", "7891000000028|PRETO|G"},
                              f.dtgSKUs.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(f.cEan.Index).Value & "|" & r.Cells(f.cCor.Index).Value.ToString() & "|" & r.Cells(f.cTamanho.Index).Value.ToString()).ToArray())
+                ' The colour tiles, rebuilt as the images arrive: one tile and one label per colour.
+                Assert.Equal({"lbl1", "lbl2", "pbx1", "pbx2"}, f.pnlImagens.Controls.Cast(Of Control).Select(Function(c) c.Name).OrderBy(Function(n) n).ToArray())
                 Assert.True(f.btnEnviarAnalise.Visible)
                 Assert.True(f.txtReferencia.Enabled)
             Finally
@@ -95,6 +97,17 @@ Public Class Eldalor2AbrirTests
                 Assert.Equal("AZUL", f.pnlImagens.Controls("pbx1").Tag)
                 Assert.EndsWith("1201_REF1201_AZUL_1.jpg", f.pbxImagem1.Tag)
                 Assert.Equal("SEM IMAGEM", f.pbxImagem2.Tag)
+
+                ' A slot whose file does not load shows "sem imagem" again when the colour is chosen.
+                File.WriteAllText(Path.Combine(Path.GetTempPath(), "1201", "1201_REF1201_AZUL_2.jpg"), "x")
+                f.selecionaCor(f.pnlImagens.Controls("pbx1"), EventArgs.Empty)
+                Assert.Equal("SEM IMAGEM", f.pbxImagem2.Tag)
+                Assert.NotEqual(0, f.pbxImagem2.Image.Width)
+
+                ' "Adicionar imagem" with the file dialog (a form with no name) cancelled keeps the slot's image.
+                cx.FecharForms.Add("")
+                f.pbxImagem1.ContextMenuStrip.Items(0).PerformClick()
+                Assert.Equal(20, f.pbxImagem1.Image.Width)
 
                 ' Esc, then OK and not Yes: the sheet stays open with its images.
                 f.frmELDALOR_KeyDown(f, New KeyEventArgs(Keys.Escape))
