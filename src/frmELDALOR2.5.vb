@@ -555,20 +555,20 @@ Partial Public Class frmELDALOR2
                     ' Only the position-1 file is used as the colour thumbnail.
                     If fi.FullName Like "*_" & cor & "_1.jpg" Then
                         Try
-                            Dim fs As New System.IO.FileStream(fi.FullName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                            Dim bmp As New System.Drawing.Bitmap(System.Drawing.Image.FromStream(fs))
-                            pbx.Image = bmp
-                            fs.Close()
+                            Using fs As New System.IO.FileStream(fi.FullName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                                Dim bmp As New System.Drawing.Bitmap(System.Drawing.Image.FromStream(fs))
+                                pbx.Image = bmp
+                            End Using
                         Catch ex As Exception
                         End Try
                     End If
                 Else
                     If fi.FullName Like "*" & Split(cor, vbNewLine)(0) & "_" & Split(cor, vbNewLine)(1) & "_1.jpg" Then
                         Try
-                            Dim fs As New System.IO.FileStream(fi.FullName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-                            Dim bmp As New System.Drawing.Bitmap(System.Drawing.Image.FromStream(fs))
-                            pbx.Image = bmp
-                            fs.Close()
+                            Using fs As New System.IO.FileStream(fi.FullName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                                Dim bmp As New System.Drawing.Bitmap(System.Drawing.Image.FromStream(fs))
+                                pbx.Image = bmp
+                            End Using
                         Catch ex As Exception
                         End Try
                     End If
