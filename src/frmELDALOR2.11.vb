@@ -392,9 +392,9 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        ' Grouped products also need a description and a release per SKU.
+        ' Grouped products also need a reference, a description and a release per SKU.
         If isAgrupada Then
-            If txtDescricaoSKU.Text = "" Or txtReleaseSKU.Text = "" Then
+            If txtReferenciaSKU.Text = "" Or txtDescricaoSKU.Text = "" Or txtReleaseSKU.Text = "" Then
                 MsgBox("Informe todos os campos.", vbCritical)
                 Exit Sub
             End If
@@ -448,7 +448,8 @@ Partial Public Class frmELDALOR2
             Next
 
             dtgSKUs.Rows.Add()
-            dtgSKUs(cReferencia.Index, dtgSKUs.RowCount - 1).Value = txtReferencia.Text
+            ' A grouped sheet's reference box holds only "ELDALOR AGRUPADA"; its SKUs take theirs.
+            dtgSKUs(cReferencia.Index, dtgSKUs.RowCount - 1).Value = If(isAgrupada, txtReferenciaSKU.Text, txtReferencia.Text)
             dtgSKUs(cEan.Index, dtgSKUs.RowCount - 1).Value = txtEan.Text
             dtgSKUs(cDescricao.Index, dtgSKUs.RowCount - 1).Value = txtDescricaoSKU.Text
             dtgSKUs(cRelease.Index, dtgSKUs.RowCount - 1).Value = txtReleaseSKU.Text
@@ -474,10 +475,11 @@ Partial Public Class frmELDALOR2
             Next
 
             ' The panel position is computed before the add, so it is 1-based: with two colours
-            ' listed, a new colour gets position 3.
-            If listaCores.Contains(cbxCor.Text) = False Then
-                adicionaPainelCor(listaCores.Count + 1, cbxCor.Text)
-                listaCores.Add(cbxCor.Text)
+            ' listed, a new colour gets position 3. A grouped sheet lists "reference<newline>colour".
+            Dim corPainel As String = If(isAgrupada, txtReferenciaSKU.Text & vbCrLf & cbxCor.Text, cbxCor.Text)
+            If listaCores.Contains(corPainel) = False Then
+                adicionaPainelCor(listaCores.Count + 1, corPainel)
+                listaCores.Add(corPainel)
             End If
 
             ' Only the EAN is cleared. Reference, size, colour and SKU description stay filled for

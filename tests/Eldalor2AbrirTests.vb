@@ -161,6 +161,28 @@ Public Class Eldalor2AbrirTests
         End Using
     End Sub
 
+    ''' <summary>A grouped sheet (SKUs of two references) takes a new SKU with the reference typed for it.</summary>
+    <Fact>
+    Public Sub AdicionarSkuEmFichaAgrupadaLevaAReferenciaDoSku()
+        Executar("INSERT INTO sim_ficha_analise_produto_02 (id, licensed_id, fase, referencia) VALUES (1301, 1, 1, 'REFA')")
+        Executar("INSERT INTO sim_fpa02_produto (ficha02_id, referencia, ean, color_id, size_id) VALUES (1301,'REFA','7891000000080',3,2),(1301,'REFB','7891000000097',1,2)")
+        Using cx As New Caixas()
+            Dim f = AbreEldalor2(1301)
+            Try
+                Assert.Equal("ELDALOR AGRUPADA", f.txtReferencia.Text)
+                f.txtReferenciaSKU.Text = "REFB"
+                f.txtDescricaoSKU.Text = "Camiseta B"
+                f.txtReleaseSKU.Text = "Camiseta B azul"
+                AdicionaSku(f, "AZUL", "G", "7891000000103")
+                Assert.Empty(cx.Textos)
+                Assert.Equal("REFB", f.dtgSKUs(f.cReferencia.Index, 2).Value)
+                Assert.Equal("REFB" & vbCrLf & "AZUL", f.pnlImagens.Controls("pbx3").Tag)
+            Finally
+                f.Dispose()
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>
     ''' A new sheet's colour changed in the grid takes its images along (corAnteriorEdicao is set
     ''' when the edit begins), and the remove column takes its row out.
