@@ -204,6 +204,7 @@ Partial Public Class frmELDALOR2
             requestDir.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
             requestDir.Method = WebRequestMethods.Ftp.MakeDirectory
             Dim responseDir As FtpWebResponse = requestDir.GetResponse
+            responseDir.Close()
             pasta_nova = True
         Catch ex As Exception
 
@@ -223,6 +224,7 @@ Partial Public Class frmELDALOR2
                 sub_dirs.Add(linha)
                 linha = streamReader.ReadLine
             End While
+            streamReader.Close()
             'Exclui os arquivos da pasta - faz como nova prática para evitar que fica acumulando arquivos
             ' Lista concreta com os arquivos
             Dim arquivos As List(Of String) = New List(Of String)
@@ -239,6 +241,7 @@ Partial Public Class frmELDALOR2
                     ftpReq.UsePassive = False
                 End If
                 Dim response As FtpWebResponse = ftpReq.GetResponse
+                response.Close()
             Next
 
             'publica novas imagens no ftp
@@ -389,9 +392,9 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        ' Grouped products also need a description and a release per SKU.
+        ' Grouped products also need a reference, a description and a release per SKU.
         If isAgrupada Then
-            If txtDescricaoSKU.Text = "" Or txtReleaseSKU.Text = "" Then
+            If txtReferenciaSKU.Text = "" Or txtDescricaoSKU.Text = "" Or txtReleaseSKU.Text = "" Then
                 MsgBox("Informe todos os campos.", vbCritical)
                 Exit Sub
             End If
@@ -445,7 +448,8 @@ Partial Public Class frmELDALOR2
             Next
 
             dtgSKUs.Rows.Add()
-            dtgSKUs(cReferencia.Index, dtgSKUs.RowCount - 1).Value = txtReferencia.Text
+            ' A grouped sheet's reference box holds only "ELDALOR AGRUPADA"; its SKUs take theirs.
+            dtgSKUs(cReferencia.Index, dtgSKUs.RowCount - 1).Value = If(isAgrupada, txtReferenciaSKU.Text, txtReferencia.Text)
             dtgSKUs(cEan.Index, dtgSKUs.RowCount - 1).Value = txtEan.Text
             dtgSKUs(cDescricao.Index, dtgSKUs.RowCount - 1).Value = txtDescricaoSKU.Text
             dtgSKUs(cRelease.Index, dtgSKUs.RowCount - 1).Value = txtReleaseSKU.Text
@@ -471,10 +475,11 @@ Partial Public Class frmELDALOR2
             Next
 
             ' The panel position is computed before the add, so it is 1-based: with two colours
-            ' listed, a new colour gets position 3.
-            If listaCores.Contains(cbxCor.Text) = False Then
-                adicionaPainelCor(listaCores.Count + 1, cbxCor.Text)
-                listaCores.Add(cbxCor.Text)
+            ' listed, a new colour gets position 3. A grouped sheet lists "reference<newline>colour".
+            Dim corPainel As String = If(isAgrupada, txtReferenciaSKU.Text & vbCrLf & cbxCor.Text, cbxCor.Text)
+            If listaCores.Contains(corPainel) = False Then
+                adicionaPainelCor(listaCores.Count + 1, corPainel)
+                listaCores.Add(corPainel)
             End If
 
             ' Only the EAN is cleared. Reference, size, colour and SKU description stay filled for

@@ -57,14 +57,16 @@ Partial Public Class frmELDALOR2
             For Each IMG In files
                 Try
                     If IMG.FullName Like "*" & zzzz & "*" Then
-                        enc = True
                         ' The pixels are copied into a new Bitmap and the stream is closed, so the
-                        ' jpg is not locked and DragDrops can rename it.
-                        Dim fsNoLock As New FileStream(IMG.FullName, FileMode.Open, FileAccess.Read)
-                        Dim bmpNoLock As New Bitmap(Image.FromStream(fsNoLock))
-                        pictBox.Image = bmpNoLock
+                        ' jpg is not locked and DragDrops can rename it. A file that does not load
+                        ' leaves enc False, so the slot gets "SEM IMAGEM".
+                        Using fsNoLock As New FileStream(IMG.FullName, FileMode.Open, FileAccess.Read)
+                            Using imgNoLock As Image = Image.FromStream(fsNoLock)
+                                pictBox.Image = New Bitmap(imgNoLock)
+                            End Using
+                        End Using
+                        enc = True
                         pictBox.Tag = IMG.FullName
-                        fsNoLock.Close()
                         Exit For
                     End If
                 Catch ex As Exception
@@ -409,6 +411,7 @@ Partial Public Class frmELDALOR2
             requestPasta.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
             requestPasta.Method = WebRequestMethods.Ftp.MakeDirectory
             Dim responsePasta As FtpWebResponse = CType(requestPasta.GetResponse(), FtpWebResponse)
+            responsePasta.Close()
         Catch ex As Exception
 
         End Try
@@ -419,6 +422,7 @@ Partial Public Class frmELDALOR2
             requestLog.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
             requestLog.Method = WebRequestMethods.Ftp.MakeDirectory
             Dim responseLog As FtpWebResponse = CType(requestLog.GetResponse(), FtpWebResponse)
+            responseLog.Close()
         Catch ex As Exception
 
         End Try
@@ -443,6 +447,7 @@ Partial Public Class frmELDALOR2
                 objReader.Add(linha)
                 linha = reader.ReadLine()
             Loop
+            reader.Close()
 
             Dim cont As Integer = 1
 

@@ -74,6 +74,8 @@ Public Class Eldalor2AbrirTests
                 Assert.False(f.txtTipoView.Visible)
                 Assert.Equal({"7891000000011|AZUL|M", "7891000000028|PRETO|G"},
                              f.dtgSKUs.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(f.cEan.Index).Value & "|" & r.Cells(f.cCor.Index).Value.ToString() & "|" & r.Cells(f.cTamanho.Index).Value.ToString()).ToArray())
+                ' The colour tiles, rebuilt as the images arrive: one tile and one label per colour.
+                Assert.Equal({"lbl1", "lbl2", "pbx1", "pbx2"}, f.pnlImagens.Controls.Cast(Of Control).Select(Function(c) c.Name).OrderBy(Function(n) n).ToArray())
                 Assert.True(f.btnEnviarAnalise.Visible)
                 Assert.True(f.txtReferencia.Enabled)
             Finally
@@ -95,6 +97,17 @@ Public Class Eldalor2AbrirTests
                 Assert.Equal("AZUL", f.pnlImagens.Controls("pbx1").Tag)
                 Assert.EndsWith("1201_REF1201_AZUL_1.jpg", f.pbxImagem1.Tag)
                 Assert.Equal("SEM IMAGEM", f.pbxImagem2.Tag)
+
+                ' A slot whose file does not load shows "sem imagem" again when the colour is chosen.
+                File.WriteAllText(Path.Combine(Path.GetTempPath(), "1201", "1201_REF1201_AZUL_2.jpg"), "x")
+                f.selecionaCor(f.pnlImagens.Controls("pbx1"), EventArgs.Empty)
+                Assert.Equal("SEM IMAGEM", f.pbxImagem2.Tag)
+                Assert.NotEqual(0, f.pbxImagem2.Image.Width)
+
+                ' "Adicionar imagem" with the file dialog (a form with no name) cancelled keeps the slot's image.
+                cx.FecharForms.Add("")
+                f.pbxImagem1.ContextMenuStrip.Items(0).PerformClick()
+                Assert.Equal(20, f.pbxImagem1.Image.Width)
 
                 ' Esc, then OK and not Yes: the sheet stays open with its images.
                 f.frmELDALOR_KeyDown(f, New KeyEventArgs(Keys.Escape))
@@ -142,6 +155,28 @@ Public Class Eldalor2AbrirTests
                 AdicionaSku(f, "AZUL", "M", "7891000000059")
                 Assert.Equal(1, f.dtgSKUs.RowCount)
                 Assert.Equal("AZUL", f.pnlImagens.Controls("pbx1").Tag)
+            Finally
+                f.Dispose()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>A grouped sheet (SKUs of two references) takes a new SKU with the reference typed for it.</summary>
+    <Fact>
+    Public Sub AdicionarSkuEmFichaAgrupadaLevaAReferenciaDoSku()
+        Executar("INSERT INTO sim_ficha_analise_produto_02 (id, licensed_id, fase, referencia) VALUES (1301, 1, 1, 'REFA')")
+        Executar("INSERT INTO sim_fpa02_produto (ficha02_id, referencia, ean, color_id, size_id) VALUES (1301,'REFA','7891000000080',3,2),(1301,'REFB','7891000000097',1,2)")
+        Using cx As New Caixas()
+            Dim f = AbreEldalor2(1301)
+            Try
+                Assert.Equal("ELDALOR AGRUPADA", f.txtReferencia.Text)
+                f.txtReferenciaSKU.Text = "REFB"
+                f.txtDescricaoSKU.Text = "Camiseta B"
+                f.txtReleaseSKU.Text = "Camiseta B azul"
+                AdicionaSku(f, "AZUL", "G", "7891000000103")
+                Assert.Empty(cx.Textos)
+                Assert.Equal("REFB", f.dtgSKUs(f.cReferencia.Index, 2).Value)
+                Assert.Equal("REFB" & vbCrLf & "AZUL", f.pnlImagens.Controls("pbx3").Tag)
             Finally
                 f.Dispose()
             End Try
