@@ -1373,6 +1373,8 @@ Public Class frmCadastrarProduto
             strSQL &= "ON TRIM(p.reference)=TRIM(pro.referencia)" & vbCrLf
             strSQL &= "WHERE TRIM(referencia)=" & cSQLString(reference) & vbCrLf
             strSQL &= "AND UPPER(TRIM(nomearquivo)) NOT LIKE 'ERRO%'" & vbCrLf
+            ' One row per image: the join gives one per product row (colour/size) of the reference.
+            strSQL &= "GROUP BY referencia, anexo" & vbCrLf
             strSQL &= "ORDER BY referencia" & vbCrLf
 
             Using dr As IDataReader = getReader(conn, strSQL)
@@ -1439,11 +1441,19 @@ Public Class frmCadastrarProduto
 
         dicRef = getBytes()
 
+        ' With no image there is nothing to send, and the IN list of the update below would be empty.
+        If dicRef.Count = 0 Then
+            MsgBox("Não há imagens para enviar.", vbInformation)
+            Exit Sub
+        End If
+
         ' Lets the form repaint before the FTP calls block the UI thread.
         Application.DoEvents()
 
-        Dim url = "ftp://203.0.113.10"
-        Dim pasta As String = "/galrovio/"
+        ' Server, folder and account come from the settings (CfgFTP).
+        Dim cFTP As New CfgFTP
+        Dim url = cFTP.ftp
+        Dim pasta As String = cFTP.ftpFolderOficial
 
         Dim in_Query As New List(Of String)
 
@@ -1460,7 +1470,7 @@ Public Class frmCadastrarProduto
                 Dim requestD As FtpWebRequest = FtpWebRequest.Create(url & pasta & item.Key & "-" & k & ".jpg")
                 requestD.Method = WebRequestMethods.Ftp.DeleteFile
 
-                requestD.Credentials = New NetworkCredential("FTP_USER_PLACEHOLDER", "FTP_PASSWORD_PLACEHOLDER")
+                requestD.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
 
                 Dim deletesuceso As FtpWebResponse
 
@@ -1481,7 +1491,7 @@ Public Class frmCadastrarProduto
                     Dim request As FtpWebRequest = FtpWebRequest.Create(url & pasta & item.Key & "-" & i & ".jpg")
                     request.Method = WebRequestMethods.Ftp.UploadFile
 
-                    request.Credentials = New NetworkCredential("FTP_USER_PLACEHOLDER", "FTP_PASSWORD_PLACEHOLDER")
+                    request.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
 
                     request.ContentLength = b.Length
                     request.UsePassive = True

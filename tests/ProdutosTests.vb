@@ -129,6 +129,53 @@ Public Class ProdutosTests
     End Sub
 
     <Fact>
+    Public Sub EnviarImagensPoeNoFtpCadaImagemDaReferenciaUmaVez()
+        Produtos()
+        Executar("DELETE FROM sim_fpa02_anexos; DELETE FROM sim_fpa02_produto; DELETE FROM sim_ficha_analise_produto_02; DELETE FROM produto_img_manual")
+        Executar("INSERT INTO sim_ficha_analise_produto_02 (id, licensed_id, fase, status, referencia) VALUES (901,1,4,2,'CAM01')")
+        Executar("INSERT INTO sim_fpa02_produto (ficha02_id, referencia, ean) VALUES (901,'CAM01','7890000000011')")
+        ' One manual image (3 pixels wide) and one sheet image (5); CAM01 has three product rows.
+        For Each largura In {3, 5}
+            Using bmp As New System.Drawing.Bitmap(largura, 2), ms As New MemoryStream()
+                bmp.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+                Executar(If(largura = 3, "INSERT INTO produto_img_manual (id, licensed_id, referencia, nomearquivo, anexo, extensao) VALUES (1, 1, 'CAM01', 'FRENTE.JPG', @p0, 'JPG')",
+                            "INSERT INTO sim_fpa02_anexos (fpa02_id, nomearquivo, tipo, anexo) VALUES (901, 'CAM01_PRETO_1.JPG', 'JPG', @p0)"), ms.ToArray())
+            End Using
+        Next
+        Dim cFTP As New CfgFTP
+        For k = 1 To 5
+            EnviaFtp(cFTP.ftpFolderOficial, "CAM01-" & k & ".jpg")
+        Next
+
+        Menu().abreConsultaProdutos()
+        Dim f = Padrao(Of frmProdutos)()
+        Try
+            Using caixas As New Caixas(DialogResult.Yes)
+                Using cp = AbrirCam01(f)
+                    Chamar(cp, "btnFTP_Click", Nothing, EventArgs.Empty)
+                End Using
+                ' BON01 has no image: nothing to send.
+                Chamar(f, "dtgDados_CellDoubleClick", f.dtgDados, New DataGridViewCellEventArgs(0, 0))
+                Using cp = Padrao(Of frmCadastrarProduto)()
+                    Chamar(cp, "btnFTP_Click", Nothing, EventArgs.Empty)
+                End Using
+                Assert.Equal({"Deseja enviar as imagens para o Omnichannel?", "Imagens enviadas com sucesso.", "Deseja enviar as imagens para o Omnichannel?", "Não há imagens para enviar."}, caixas.Textos)
+            End Using
+            Dim req = CType(Net.WebRequest.Create(cFTP.ftp & cFTP.ftpFolderOficial), Net.FtpWebRequest)
+            req.Credentials = New Net.NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
+            req.Method = Net.WebRequestMethods.Ftp.ListDirectory
+            Using r As New StreamReader(req.GetResponse().GetResponseStream()), wc As New Net.WebClient With {.Credentials = req.Credentials}
+                Assert.Equal({"CAM01-1.jpg", "CAM01-2.jpg"}, r.ReadToEnd().Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(n) Path.GetFileName(n)).Where(Function(n) n.StartsWith("CAM01-")).OrderBy(Function(n) n).ToArray())
+                Dim larguras = {1, 2}.Select(Function(k) System.Drawing.Image.FromStream(New MemoryStream(wc.DownloadData(cFTP.ftp & cFTP.ftpFolderOficial & "CAM01-" & k & ".jpg"))).Width)
+                Assert.Equal({3, 5}, larguras)
+            End Using
+            Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM product WHERE licensed_id=1 AND reference='CAM01' AND integradoftpomni"))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PedidosENotasListamOsEansSemCadastroNaJanelaDoMenu()
         Executar("DELETE FROM product; DELETE FROM order_item; DELETE FROM invoice_item")
         Executar("INSERT INTO product (licensed_id, reference, ean) VALUES (1,'REF1','7890000000001')")
