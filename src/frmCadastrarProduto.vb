@@ -548,14 +548,18 @@ Public Class frmCadastrarProduto
         End Using
     End Sub
     ''' <summary>
-    ''' Pastes comma-separated clipboard text, one EAN per line, into the ean cells from the current
-    ''' row down, stopping before the last grid row. The start row must not be marked Lavender. Once
-    ''' the clipboard lines run out, ReadLine returns Nothing and the remaining cells are emptied.
+    ''' Pastes comma-separated or plain clipboard text, one EAN per line, into the ean cells from the
+    ''' current row down, stopping before the last grid row. The start row must not be marked
+    ''' Lavender. Once the clipboard lines run out, ReadLine returns Nothing and the remaining cells
+    ''' are emptied.
     ''' </summary>
     Private Sub btnColarEan_Click(sender As Object, e As EventArgs)
 
         Dim clipboardData As IDataObject = Clipboard.GetDataObject()
-        Dim eanList As New StreamReader(CType(clipboardData.GetData(DataFormats.CommaSeparatedValue), Stream))
+        Dim dados = clipboardData.GetData(DataFormats.CommaSeparatedValue)
+        ' Text copied from an editor has no comma-separated form; its lines are read the same way.
+        If dados Is Nothing Then dados = New MemoryStream(System.Text.Encoding.UTF8.GetBytes(Clipboard.GetText()))
+        Dim eanList As New StreamReader(CType(dados, Stream))
 
         If dtgGrade.CurrentCell.RowIndex >= 0 Then
             Dim i = dtgGrade.CurrentCell.RowIndex
@@ -588,7 +592,7 @@ Public Class frmCadastrarProduto
                     Dim caminho As String
                     ' The file name is the temp folder plus "anexo", "anexo." and the extension,
                     ' e.g. "...\Temp\anexoanexo.PDF". Every click reuses that one file. Any error
-                    ' in this handler ends in the empty Catch below, with no message.
+                    ' in this handler ends in the Catch below, which shows it.
                     caminho = System.IO.Path.GetTempPath() & "anexo"
 
                     Dim bytes() As Byte
@@ -687,6 +691,7 @@ Public Class frmCadastrarProduto
                                     dicNovo.Add("nomearquivo", cSQLString(UCase(nome)))
 
                                     Dim sql = SalvarSql(conn, dicIdAtual, dicNovo, strTabela, True)
+                                    If sql <> "" Then Throw New Exception(sql)
 
                                     dtgAnexos("nomeArquivo", e.RowIndex).Value = UCase(nome)
 
@@ -704,6 +709,7 @@ Public Class frmCadastrarProduto
                                             dicNovo.Add("nomearquivo", cSQLString(UCase(nome)))
 
                                             Dim sql = SalvarSql(conn, dicIdAtual, dicNovo, strTabela, True)
+                                            If sql <> "" Then Throw New Exception(sql)
 
                                             dtgAnexos("nomeArquivo", e.RowIndex).Value = UCase(nome)
 
@@ -724,7 +730,7 @@ Public Class frmCadastrarProduto
                 End If
 
             Catch ex As Exception
-
+                MsgBox("Erro no anexo." & vbCrLf & vbCrLf & ex.Message)
             End Try
 
         End If
@@ -1146,7 +1152,7 @@ Public Class frmCadastrarProduto
                 pbxPreview.Image = Image.FromFile(caminhoArquivo)
                 Dim stream As New System.IO.MemoryStream()
                 pbxPreview.Image.Save(stream, ImageFormat.Jpeg)
-                aByte = stream.GetBuffer()
+                aByte = stream.ToArray()
                 pbxPreview.Visible = True
             Else
                 MsgBox("O arquivo deve estar no formato jpg.", vbCritical, "Erro")
@@ -1476,6 +1482,7 @@ Public Class frmCadastrarProduto
 
                 Try
                     deletesuceso = requestD.GetResponse()
+                    deletesuceso.Close()
                 Catch ex As Exception
                     Exit For
                 End Try
@@ -1512,7 +1519,8 @@ Public Class frmCadastrarProduto
                     ' An upload error ends the whole send. The flag update below is reached only
                     ' when every upload succeeded, so no reference is marked as sent after a
                     ' failure.
-                    Throw New Exception(TryCast(webEx.Response, FtpWebResponse).StatusDescription)
+                    ' With no answer from the server (refused, timed out) there is no response.
+                    Throw New Exception(If(TryCast(webEx.Response, FtpWebResponse)?.StatusDescription, webEx.Message))
                 End Try
 
             Next

@@ -63,6 +63,9 @@ Public Class ProdutosTests
                     Assert.Equal("CAMISETA BASICA", cp.txtDescricao.Text)
                     Assert.Equal("10/03/2025", cp.txtDataEntrega.Text)
                     Assert.Equal(Today.ToString("dd/MM/yyyy"), cp.txtDataCadastro.Text)
+                    ' Pasting plain text (no comma-separated data) leaves the database rows as they are.
+                    Clipboard.SetText("7890000000099")
+                    Chamar(cp, "btnColarEan_Click", Nothing, EventArgs.Empty)
                     Assert.Equal({"7890000000011", "7890000000012"}, Coluna(cp.dtgGrade, "ean").OrderBy(Function(x) x).ToArray())
                 End Using
                 Assert.DoesNotContain(caixas.Textos, Function(t) t.Contains("não pertencem"))
