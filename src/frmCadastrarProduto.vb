@@ -548,14 +548,18 @@ Public Class frmCadastrarProduto
         End Using
     End Sub
     ''' <summary>
-    ''' Pastes comma-separated clipboard text, one EAN per line, into the ean cells from the current
-    ''' row down, stopping before the last grid row. The start row must not be marked Lavender. Once
-    ''' the clipboard lines run out, ReadLine returns Nothing and the remaining cells are emptied.
+    ''' Pastes comma-separated or plain clipboard text, one EAN per line, into the ean cells from the
+    ''' current row down, stopping before the last grid row. The start row must not be marked
+    ''' Lavender. Once the clipboard lines run out, ReadLine returns Nothing and the remaining cells
+    ''' are emptied.
     ''' </summary>
     Private Sub btnColarEan_Click(sender As Object, e As EventArgs)
 
         Dim clipboardData As IDataObject = Clipboard.GetDataObject()
-        Dim eanList As New StreamReader(CType(clipboardData.GetData(DataFormats.CommaSeparatedValue), Stream))
+        Dim dados = clipboardData.GetData(DataFormats.CommaSeparatedValue)
+        ' Text copied from an editor has no comma-separated form; its lines are read the same way.
+        If dados Is Nothing Then dados = New MemoryStream(System.Text.Encoding.UTF8.GetBytes(Clipboard.GetText()))
+        Dim eanList As New StreamReader(CType(dados, Stream))
 
         If dtgGrade.CurrentCell.RowIndex >= 0 Then
             Dim i = dtgGrade.CurrentCell.RowIndex
@@ -588,7 +592,7 @@ Public Class frmCadastrarProduto
                     Dim caminho As String
                     ' The file name is the temp folder plus "anexo", "anexo." and the extension,
                     ' e.g. "...\Temp\anexoanexo.PDF". Every click reuses that one file. Any error
-                    ' in this handler ends in the empty Catch below, with no message.
+                    ' in this handler ends in the Catch below, which shows it.
                     caminho = System.IO.Path.GetTempPath() & "anexo"
 
                     Dim bytes() As Byte
@@ -687,6 +691,7 @@ Public Class frmCadastrarProduto
                                     dicNovo.Add("nomearquivo", cSQLString(UCase(nome)))
 
                                     Dim sql = SalvarSql(conn, dicIdAtual, dicNovo, strTabela, True)
+                                    If sql <> "" Then Throw New Exception(sql)
 
                                     dtgAnexos("nomeArquivo", e.RowIndex).Value = UCase(nome)
 
@@ -704,6 +709,7 @@ Public Class frmCadastrarProduto
                                             dicNovo.Add("nomearquivo", cSQLString(UCase(nome)))
 
                                             Dim sql = SalvarSql(conn, dicIdAtual, dicNovo, strTabela, True)
+                                            If sql <> "" Then Throw New Exception(sql)
 
                                             dtgAnexos("nomeArquivo", e.RowIndex).Value = UCase(nome)
 
@@ -724,7 +730,7 @@ Public Class frmCadastrarProduto
                 End If
 
             Catch ex As Exception
-
+                MsgBox("Erro no anexo." & vbCrLf & vbCrLf & ex.Message)
             End Try
 
         End If
@@ -1146,7 +1152,7 @@ Public Class frmCadastrarProduto
                 pbxPreview.Image = Image.FromFile(caminhoArquivo)
                 Dim stream As New System.IO.MemoryStream()
                 pbxPreview.Image.Save(stream, ImageFormat.Jpeg)
-                aByte = stream.GetBuffer()
+                aByte = stream.ToArray()
                 pbxPreview.Visible = True
             Else
                 MsgBox("O arquivo deve estar no formato jpg.", vbCritical, "Erro")
@@ -1373,6 +1379,8 @@ Public Class frmCadastrarProduto
             strSQL &= "ON TRIM(p.reference)=TRIM(pro.referencia)" & vbCrLf
             strSQL &= "WHERE TRIM(referencia)=" & cSQLString(reference) & vbCrLf
             strSQL &= "AND UPPER(TRIM(nomearquivo)) NOT LIKE 'ERRO%'" & vbCrLf
+            ' One row per image: the join gives one per product row (colour/size) of the reference.
+            strSQL &= "GROUP BY referencia, anexo" & vbCrLf
             strSQL &= "ORDER BY referencia" & vbCrLf
 
             Using dr As IDataReader = getReader(conn, strSQL)
@@ -1439,11 +1447,19 @@ Public Class frmCadastrarProduto
 
         dicRef = getBytes()
 
+        ' With no image there is nothing to send, and the IN list of the update below would be empty.
+        If dicRef.Count = 0 Then
+            MsgBox("Não há imagens para enviar.", vbInformation)
+            Exit Sub
+        End If
+
         ' Lets the form repaint before the FTP calls block the UI thread.
         Application.DoEvents()
 
-        Dim url = "ftp://203.0.113.10"
-        Dim pasta As String = "/galrovio/"
+        ' Server, folder and account come from the settings (CfgFTP).
+        Dim cFTP As New CfgFTP
+        Dim url = cFTP.ftp
+        Dim pasta As String = cFTP.ftpFolderOficial
 
         Dim in_Query As New List(Of String)
 
@@ -1460,12 +1476,13 @@ Public Class frmCadastrarProduto
                 Dim requestD As FtpWebRequest = FtpWebRequest.Create(url & pasta & item.Key & "-" & k & ".jpg")
                 requestD.Method = WebRequestMethods.Ftp.DeleteFile
 
-                requestD.Credentials = New NetworkCredential("FTP_USER_PLACEHOLDER", "FTP_PASSWORD_PLACEHOLDER")
+                requestD.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
 
                 Dim deletesuceso As FtpWebResponse
 
                 Try
                     deletesuceso = requestD.GetResponse()
+                    deletesuceso.Close()
                 Catch ex As Exception
                     Exit For
                 End Try
@@ -1481,7 +1498,7 @@ Public Class frmCadastrarProduto
                     Dim request As FtpWebRequest = FtpWebRequest.Create(url & pasta & item.Key & "-" & i & ".jpg")
                     request.Method = WebRequestMethods.Ftp.UploadFile
 
-                    request.Credentials = New NetworkCredential("FTP_USER_PLACEHOLDER", "FTP_PASSWORD_PLACEHOLDER")
+                    request.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
 
                     request.ContentLength = b.Length
                     request.UsePassive = True
@@ -1502,7 +1519,8 @@ Public Class frmCadastrarProduto
                     ' An upload error ends the whole send. The flag update below is reached only
                     ' when every upload succeeded, so no reference is marked as sent after a
                     ' failure.
-                    Throw New Exception(TryCast(webEx.Response, FtpWebResponse).StatusDescription)
+                    ' With no answer from the server (refused, timed out) there is no response.
+                    Throw New Exception(If(TryCast(webEx.Response, FtpWebResponse)?.StatusDescription, webEx.Message))
                 End Try
 
             Next
