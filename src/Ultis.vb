@@ -61,9 +61,10 @@ Module Ultis
                 If Decimal.TryParse(Valor1, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, VR) Then
                 Else
 
-                    ' Comma-only text such as "12,5" becomes "12.5" and parses on the retry.
+                    ' Comma-only text such as "12,5" becomes "12.5" and parses on the retry. Text with
+                    ' a dot is local text: "1.234,56" loses its grouping dots and becomes "1234.56".
                     If Not Valor1.IndexOf(".") = -1 Then
-                        Valor1 = Valor1.Replace(".", ",")
+                        Valor1 = Valor1.Replace(".", "").Replace(",", ".")
                     Else
                         Valor1 = Valor1.Replace(",", ".")
                     End If
@@ -269,17 +270,16 @@ Module Ultis
     Function FormatarCnpjCpf(cnpjCpf As String) As String
         Dim formatado As String
 
-        ' Length is tested before separators are removed, so only unmasked strings get a mask;
-        ' other lengths come back unchanged.
-        If cnpjCpf.Length = 11 Then
-            cnpjCpf = cnpjCpf.Replace(".", "").Replace("-", "").Replace("/", "")
+        ' Length is tested after separators are removed, so masked and unmasked strings get the
+        ' same mask; other lengths come back unchanged.
+        Dim digitos As String = cnpjCpf.Replace(".", "").Replace("-", "").Replace("/", "")
+        If digitos.Length = 11 Then
             ' ToUInt64 drops leading zeros, and the zero-filled mask restores them: "01234567890"
             ' gives "012.345.678-90".
-            formatado = Convert.ToUInt64(cnpjCpf).ToString(
+            formatado = Convert.ToUInt64(digitos).ToString(
                 "000\.000\.000\-00")
-        ElseIf cnpjCpf.Length = 14 Then
-            cnpjCpf = cnpjCpf.Replace(".", "").Replace("-", "").Replace("/", "")
-            formatado = Convert.ToUInt64(cnpjCpf).ToString(
+        ElseIf digitos.Length = 14 Then
+            formatado = Convert.ToUInt64(digitos).ToString(
                 "00\.000\.000\/0000\-00")
         Else
             formatado = cnpjCpf

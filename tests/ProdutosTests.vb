@@ -134,7 +134,7 @@ Public Class ProdutosTests
         Executar("INSERT INTO product (licensed_id, reference, ean) VALUES (1,'REF1','7890000000001')")
         Executar("INSERT INTO order_item (order_id, licensed_id, cnpj, codigo, emissiondate, producteanonclient) VALUES " &
                  "(10,1,'11222333000181','P10',current_date,'7890000000001'), (10,1,'11222333000181','P10',current_date,'7891111111111'), " &
-                 "(11,1,'11222333000181','P11',current_date-30,'7891111111111'), (12,1,'11222333000181','P12',current_date-730,'7892222222222'), " &
+                 "(11,1,'123.456.789-09','P11',current_date-30,'7891111111111'), (12,1,'11222333000181','P12',current_date-730,'7892222222222'), " &
                  "(13,2,'11222333000181','P13',current_date,'7893333333333')")
         Executar("INSERT INTO invoice_item (invoice_id, licensed_id, cnpj, numero, date, producteanonclient) VALUES " &
                  "(20,1,'11222333000181','NF20',current_date,'7894444444444'), (20,1,'11222333000181','NF20',current_date,'7890000000001'), " &
@@ -146,7 +146,7 @@ Public Class ProdutosTests
                 Assert.Equal({"7891111111111", "7892222222222"}, Coluna(f.dtgEans, "cEan"))
                 f.dtgEans.CurrentCell = f.dtgEans(0, 0)
                 Assert.Equal({"P11", "P10"}, Coluna(f.dtgDocumentos, "cNumero"))
-                Assert.Equal("11.222.333/0001-81", f.dtgDocumentos("cCnpj", 0).Value)
+                Assert.Equal({"123.456.789-09", "11.222.333/0001-81"}, Coluna(f.dtgDocumentos, "cCnpj"))
             End Using
 
             m.abreNotasProdutosNaoCadastrados()
