@@ -592,7 +592,7 @@ Module GalrovioMod
 
             For y = 0 To dtg.ColumnCount - 1
                 Try
-                    If UCase(dtg(y, i).Value & "") Like UCase("*" & texto & "*") Then
+                    If UCase(dtg(y, i).Value & "") Like UCase("*" & Replace(Replace(Replace(texto, "[", "[[]"), "?", "[?]"), "#", "[#]") & "*") Then
                         achei = True
                     End If
                 Catch ex As Exception
@@ -668,7 +668,7 @@ Module GalrovioMod
         objMail.From = New MailAddress(emailde)
 
         For Each email As String In Split(para, ";")
-            objMail.To.Add(email)
+            If Trim(email) <> "" Then objMail.To.Add(email)
         Next
 
         objMail.Subject = assunto
@@ -680,7 +680,7 @@ Module GalrovioMod
 
             Console.WriteLine("Email Enviado com Sucesso!", MsgBoxStyle.Information, "Sucesso")
         Catch ex As Exception
-            Console.WriteLine("Falha no Envio: " & vbNewLine & ex.Message, MsgBoxStyle.Critical, "Falha")
+            MsgBox("Falha no Envio: " & vbNewLine & ex.Message, MsgBoxStyle.Critical, "Falha")
 
         End Try
     End Sub
@@ -813,17 +813,22 @@ Module GalrovioMod
         strSQL = "SELECT sim_funcao FROM sim_funcoes " &
                 "WHERE modificationdate+interval '60 minutes'>=" & cTimeStampSQL(Now)
 
+        Dim executaTabelaPrecoEan As Boolean = False
+
         Using dtr As IDataReader = getReader(conexao, strSQL)
             While dtr.Read
 
                 Dim funcao = dtr("sim_funcao") & ""
 
                 If funcao = "TabelaPrecoEan" Then
-                    tabelaPrecoEan(conexao)
+                    executaTabelaPrecoEan = True
                 End If
 
             End While
         End Using
+
+        ' Run once the reader is closed: tabelaPrecoEan uses the same connection.
+        If executaTabelaPrecoEan Then tabelaPrecoEan(conexao)
     End Sub
 
     Public Sub tabelaPrecoEan(conexao As NpgsqlConnection)
@@ -888,6 +893,8 @@ Module GalrovioMod
                 Try
                     strSQL = "INSERT INTO sim_pendencias (id, sim_tipo, sim_referencia, sim_descricao, sim_prazo, sim_responsaveis, sim_dataabertura)" & vbNewLine
                     strSQL = strSQL & "VALUES (" & Contador & ", 'TABELA PREÇO', " & cSQLString(Licenciado & "-" & getNomeLicenciadoID(conexao, Licenciado)) & ", 'Itens pendentes para importação da tabela de preço.'," & cDateSQL(Today.AddDays(3)) & ", " & cSQLString(Responsaveis) & ", " & cDateSQL(Today) & ")"
+                    Dim cmmInsere As New NpgsqlCommand(strSQL, conexao)
+                    cmmInsere.ExecuteNonQuery()
                 Catch ex As Exception
 
                 End Try
@@ -933,7 +940,7 @@ Module GalrovioMod
 
     Public Sub FiltraValorCelula(dtg As DataGridView, valor As String, coluna As Integer)
         For I As Integer = 0 To dtg.RowCount - 1
-            dtg.Rows(I).Visible = UCase(dtg(coluna, I).Value) = UCase(valor)
+            dtg.Rows(I).Visible = UCase(dtg(coluna, I).Value & "") = UCase(valor)
         Next
     End Sub
 
@@ -943,7 +950,7 @@ Module GalrovioMod
         texto = InputBox("Digite o texto a ser filtrado.", "Informe o valor")
 
         For I As Integer = 0 To dtg.RowCount - 1
-            dtg.Rows(I).Visible = UCase(dtg(coluna, I).Value) Like "*" & UCase(texto) & "*"
+            dtg.Rows(I).Visible = UCase(dtg(coluna, I).Value & "") Like "*" & UCase(Replace(Replace(Replace(texto, "[", "[[]"), "?", "[?]"), "#", "[#]")) & "*"
         Next
     End Sub
 

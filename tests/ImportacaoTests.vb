@@ -100,17 +100,18 @@ Public Class ImportacaoTests
         Dim arquivo = Planilha({"EAN", "REFERENCIA", "PRECO_SELL_IN", "PRECO_SELL_OUT"},
                                {"7891000000014", "REF-A", "10,00", "20.01"},
                                {"", "ref-b", "6,50", "8"},
-                               {"7891000000021", "REF-A", "30", "40"})
+                               {"7891000000021", "REF-A", "30", "40"},
+                               {"7891000000038", "REF-C", "1.234,56", "50"})
         Dim f As frmImportacaoPreco
         Using caixas As New Caixas()
             f = ImportarPrecos(arquivo)
-            Assert.Equal({"2 preço(s) atualizado(s)."}, caixas.Textos.ToArray())
+            Assert.Equal({"3 preço(s) atualizado(s)."}, caixas.Textos.ToArray())
         End Using
 
-        Assert.Equal(3, f.dtgItens.RowCount)
-        Assert.Equal("7891000000014|10.00|20.00;7891000000021|30.00|40.00;REF-B|6.50|8.00",
+        Assert.Equal(4, f.dtgItens.RowCount)
+        Assert.Equal("7891000000014|10.00|20.00;7891000000021|30.00|40.00;7891000000038|1234.56|50.00;REF-B|6.50|8.00",
                      Escalar("SELECT string_agg(sim_product_integrationid||'|'||sim_preco_sell_in||'|'||sim_preco_sell_out, ';' ORDER BY sim_product_integrationid) FROM sim_tabela_preco_itens WHERE sim_tabela_id=1"))
-        Assert.Equal("7891000000021|1|30.00;REF-B|1|5.00;REF-B|2|6.50",
+        Assert.Equal("7891000000021|1|30.00;7891000000038|1|1234.56;REF-B|1|5.00;REF-B|2|6.50",
                      Escalar("SELECT string_agg(sim_product_integrationid||'|'||rev||'|'||sim_preco_sell_in, ';' ORDER BY sim_product_integrationid, rev) FROM sim_tabela_preco_itens_aud"))
         f.Close()
     End Sub
@@ -129,5 +130,30 @@ Public Class ImportacaoTests
         Assert.Equal({"Linha 2: 7891000000038 já está na tabela ativa OUTRA TABELA."}, f.lstErros.Items.Cast(Of String).ToArray())
         Assert.Equal(0L, Escalar("SELECT COUNT(*) FROM sim_tabela_preco_itens WHERE sim_tabela_id=1"))
         f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub FiltroDaGradeDeItensAceitaPrecoVazio()
+        LimparPrecos()
+        Executar("INSERT INTO sim_tabela_preco_itens (sim_tabela_id, sim_product_integrationid, sim_preco_sell_in) VALUES (1,'REF-A',NULL),(1,'REF-B',10)")
+        Dim f = Abrir(Of frmImportacaoPreco)(Sub(m) m.abreImportacaoPreco())
+        FiltraValorCelula(f.dtgItens, "", 1)
+        Assert.Equal({True, False}, f.dtgItens.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Visible).ToArray())
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub FuncaoTabelaPrecoEanAbreUmaPendenciaPorLicenciadoSemPendenciaAberta()
+        Executar("DELETE FROM sim_pendencias; DELETE FROM sim_tabela_preco_ean; DELETE FROM sim_funcoes")
+        Executar("INSERT INTO sim_funcoes (sim_funcao, modificationdate) VALUES ('TabelaPrecoEan', @p0)", Now)
+        Executar("INSERT INTO sim_tabela_preco_ean (sim_licensed_id) VALUES (1),(1),(2)")
+        Executar("INSERT INTO sim_pendencias (id, sim_tipo, sim_referencia, sim_databaixa) VALUES (5,'TABELA PREÇO','1-Licenciado Padrão',current_date)")
+        Using c = ConexaoDB.GetConnection()
+            c.Open()
+            verificaFuncoes(c)
+            verificaFuncoes(c)
+        End Using
+        Assert.Equal("1-Licenciado Padrão|7;2-Licenciado Filial|7",
+                     Escalar("SELECT string_agg(sim_referencia||'|'||sim_responsaveis, ';' ORDER BY sim_referencia) FROM sim_pendencias WHERE sim_databaixa IS NULL AND sim_prazo=current_date+3"))
     End Sub
 End Class
