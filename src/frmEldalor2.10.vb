@@ -520,10 +520,9 @@ Partial Public Class frmELDALOR2
                 If dtgSKUs.Rows(idLinhaGrid).Visible Then
                     Dim strRetSave As String
 
-                    ' And evaluates both sides, so the cCor cell of every visible row must hold a
-                    ' MeuItemData even when the typed colour is empty. Appending "" turns an empty
-                    ' view cell into "".
-                    If dtgSKUs(cCorview.Index, idLinhaGrid).Value & "" <> "" And DirectCast(dtgSKUs(cCor.Index, idLinhaGrid).Value, MeuItemData).Descricao & "" <> "" Then
+                    ' A cCor cell with no colour chosen yet holds Nothing, and its row gets no colour
+                    ' mapping. Appending "" turns an empty view cell into "".
+                    If dtgSKUs(cCorview.Index, idLinhaGrid).Value & "" <> "" AndAlso TypeOf dtgSKUs(cCor.Index, idLinhaGrid).Value Is MeuItemData AndAlso DirectCast(dtgSKUs(cCor.Index, idLinhaGrid).Value, MeuItemData).Descricao & "" <> "" Then
                         ' The dictionaries are reused across mappings, so they are cleared first.
                         ' dicSQLs holds licensed_id, campo and de, while dicInsUpd holds only
                         ' para.
@@ -543,9 +542,9 @@ Partial Public Class frmELDALOR2
                         End If
                     End If
 
-                    ' Same rule as the colour block: the cTamanho cell must hold a MeuItemData on
-                    ' every visible row.
-                    If dtgSKUs(cTamanhoview.Index, idLinhaGrid).Value & "" <> "" And DirectCast(dtgSKUs(cTamanho.Index, idLinhaGrid).Value, MeuItemData).Descricao & "" <> "" Then
+                    ' Same rule as the colour block: a cTamanho cell with no size chosen gets no
+                    ' size mapping.
+                    If dtgSKUs(cTamanhoview.Index, idLinhaGrid).Value & "" <> "" AndAlso TypeOf dtgSKUs(cTamanho.Index, idLinhaGrid).Value Is MeuItemData AndAlso DirectCast(dtgSKUs(cTamanho.Index, idLinhaGrid).Value, MeuItemData).Descricao & "" <> "" Then
                         dicSQLs.Clear()
                         dicInsUpd.Clear()
                         dicSQLs.Add("licensed_id", licensed_id)
