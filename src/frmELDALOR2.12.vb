@@ -123,11 +123,11 @@ Partial Public Class frmELDALOR2
     End Sub
 
     Private Sub txtReleaseSku_Leave(sender As Object, e As EventArgs) Handles txtReleaseSKU.Leave
-        txtRelease.Text = formataMaisculaInicioFrases(txtRelease.Text)
+        txtReleaseSKU.Text = formataMaisculaInicioFrases(txtReleaseSKU.Text)
     End Sub
 
     Private Sub txtDescricaoSku_Leave(sender As Object, e As EventArgs) Handles txtDescricaoSKU.Leave
-        txtDescricao.Text = formataMaisculaInicioFrases(txtDescricao.Text)
+        txtDescricaoSKU.Text = formataMaisculaInicioFrases(txtDescricaoSKU.Text)
     End Sub
 
     Private Sub cbxTipo_Leave(sender As Object, e As EventArgs) Handles cbxTipo.Leave
@@ -215,8 +215,9 @@ Partial Public Class frmELDALOR2
 
         Dim wordsStr As String = txtPalavrasChave.Text.Trim
 
-        ' Spaces are stripped before splitting on commas.
-        wordsStr = wordsStr.Replace(" ", "")
+        ' Spaces after the commas are stripped before splitting on commas; a keyword of several
+        ' words keeps its inner spaces.
+        wordsStr = wordsStr.Replace(", ", ",")
 
         ' Quebrara palavras simples (palavra-chave por palavras simples .. separadas por virgulas
 
@@ -277,7 +278,7 @@ Partial Public Class frmELDALOR2
             cnn.Open()
             Using reader As IDataReader = getReader(cnn, strSQL)
                 While reader.Read()
-                    If Not dict.ContainsKey(reader("palavra") & "") Then
+                    If Not dict.ContainsKey((reader("palavra") & "").ToString.ToLower) Then
                         dict.Add((reader("palavra") & "").ToString.ToLower, (reader("plural") & "").ToString.ToLower)
                     End If
                 End While
@@ -535,7 +536,9 @@ Partial Public Class frmELDALOR2
     End Sub
 
     Private Sub cbxCategoria_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cbxCategoria.SelectionChangeCommitted
-        ' A new category invalidates the chosen subcategory id.
+        ' A new category invalidates the chosen subcategory id. Both ids come back if the change
+        ' is refused below.
+        Dim catAnterior As Integer = catId, subAnterior As Integer = subId
         subId = 0
         If cbxCategoria.SelectedItem.ToString.Trim() = String.Empty Then
             Me.catId = 0
@@ -554,6 +557,8 @@ Partial Public Class frmELDALOR2
                     ' Setting SelectedIndex in code does not raise SelectionChangeCommitted, so
                     ' this revert does not ask again.
                     cbxCategoria.SelectedIndex = oldCategoryIndex
+                    catId = catAnterior
+                    subId = subAnterior
                 End If
 
             ElseIf Not (oldCategoryIndex = cbxCategoria.SelectedIndex) Then
@@ -565,6 +570,7 @@ Partial Public Class frmELDALOR2
     End Sub
 
     Private Sub cbxSubCategoria_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cbxSubCategoria.SelectionChangeCommitted
+        Dim subAnterior As Integer = subId
         If cbxSubCategoria.SelectedItem.ToString.Trim() = String.Empty Then
             Me.subId = 0
         Else
@@ -577,6 +583,7 @@ Partial Public Class frmELDALOR2
                     carregaInfAdicionaisCategoria(False)
                 Else
                     cbxSubCategoria.SelectedIndex = oldSubCategoryIndex
+                    subId = subAnterior
                 End If
             ElseIf Not (oldSubCategoryIndex = cbxSubCategoria.SelectedIndex) Then
                 carregaInfAdicionaisCategoria(False)
