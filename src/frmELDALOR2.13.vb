@@ -43,15 +43,15 @@ AND cb.COR =vs.COR
 AND cb.TAMANHO =vs.TAMANHO 
 AND cb.ESTAMPA =vs.ESTAMPA 
 LEFT JOIN CORES C
-ON c.cor=cb.cor
+ON c.cor=vs.cor
 WHERE vitrine =2 AND vs.PRODUTO =" & idProduto
                 Using rd As IDataReader = GalrovioMod.getReaderFB(cn, strSQL)
                     While rd.Read()
-                        ' Dictionary.Add throws on a duplicate key, so each barcode may appear
-                        ' only once for this product in showcase 2. With the LEFT JOIN, a SKU with
-                        ' no barcode gets the key "", and a second such SKU throws.
-                        dSkusVTEX.Add(rd("barra") & "", Ultis.mCInt(rd("vitrine_produto_sku")))
-                        dCoresReferencias.Add(rd("barra") & "", rd("DESCRICAO") & "")
+                        ' Keyed by the showcase SKU, so SKUs with no barcode row stay apart; a SKU
+                        ' with several barcodes gives several rows and is kept once. The colour
+                        ' comes from the SKU itself, with or without a barcode.
+                        dSkusVTEX(rd("vitrine_produto_sku") & "") = Ultis.mCInt(rd("vitrine_produto_sku"))
+                        dCoresReferencias(rd("vitrine_produto_sku") & "") = rd("DESCRICAO") & ""
                     End While
                     rd.Close()
                 End Using
@@ -130,6 +130,7 @@ WHERE vitrine =2 AND vs.PRODUTO =" & idProduto
                             Dim newStream As Stream = requestSKUListImage.GetRequestStream()
 
                             newStream.Write(data, 0, data.Length)
+                            newStream.Close()
                             Using response As HttpWebResponse = requestSKUListImage.GetResponse()
                                 responseFTP = New StreamReader(response.GetResponseStream()).ReadToEnd()
                             End Using
@@ -179,6 +180,7 @@ WHERE vitrine =2 AND vs.PRODUTO =" & idProduto
             line = sr.ReadLine()
 
         End While
+        sr.Close()
 
         Dim conta As Integer = 0
 
