@@ -61,6 +61,7 @@ Public Class frmLogAlteracoesEldalor
                 listFiles.Add(fName)
                 fName = streamList.ReadLine
             End While
+            streamList.Close()
         Catch ex As Exception
             MsgBox("Não foi possível carregar o histórico de imagens." & vbCrLf & vbCrLf & ex.Message)
             Exit Sub
@@ -73,11 +74,11 @@ Public Class frmLogAlteracoesEldalor
             Dim agora As String = Now.Year & Now.Month.ToString.PadLeft(2, "0") & Now.Day.ToString.PadLeft(2, "0") & "_" & Now.Hour.ToString.PadLeft(2, "0") & Now.Minute.ToString.PadLeft(2, "0") & Now.Second.ToString.PadLeft(2, "0")
             Dim nomeArq As String = Replace(Replace(Replace(st.ToString, id_eldalor & "_", ""), id_eldalor & "/", ""), ".jpg", "") & "_" & agora & ".jpg"
             Try
-                ' A failed download is ignored, so the entry is still added and later loaded from
-                ' the temp path.
+                ' The download fails when an earlier opening already brought the file (the log
+                ' copies never change); a file that is not here either is left out of the grid.
                 My.Computer.Network.DownloadFile(cFTP.ftp & cFTP.ftpFolderLog & st, cFTP.pastatemp & st, cFTP.ftpLogin, cFTP.ftpPass)
             Catch ex As Exception
-
+                If Not IO.File.Exists(cFTP.pastatemp & st) Then Continue For
             End Try
             Dim imgLog As New LogImagens
             imgLog.cor = Split(st, "_")(1)
@@ -100,7 +101,9 @@ Public Class frmLogAlteracoesEldalor
             dicImagens.Add(imgLog.dataHora & imgLog.cor & imgLog.sequencia, imgLog)
         Next
 
-        For Each img In dicImagens.Values
+        ' The listing comes sorted by name, so by sequence before date; sorted by colour, date and
+        ' sequence, each publish's sequence 1 comes just before its sequences 2 to 5.
+        For Each img In dicImagens.Values.OrderBy(Function(i) i.cor).ThenBy(Function(i) i.dataHora).ThenBy(Function(i) i.sequencia)
             With dtgImgs
                 ' Sequence 1 opens a new row, and sequences 2 to 5 fill the last row. The sequence
                 ' must stay between 1 and 5 to name an existing iImg column.
@@ -108,8 +111,8 @@ Public Class frmLogAlteracoesEldalor
                 .Item(iData.Index, .RowCount - 1).Value = img.dataHora
                 .Item(iCor.Index, .RowCount - 1).Value = img.cor
 
-                ' Image.FromFile keeps the file open while the image is alive.
-                .Item("iImg" & img.sequencia, .RowCount - 1).Value = Image.FromFile(img.caminhoImg)
+                ' Read from the file's bytes, so the file is not kept open while the image is alive.
+                .Item("iImg" & img.sequencia, .RowCount - 1).Value = Image.FromStream(New MemoryStream(File.ReadAllBytes(img.caminhoImg)))
                 ' The local path is kept so a double-click can open the full picture.
                 .Item("iImg" & img.sequencia, .RowCount - 1).Tag = img.caminhoImg
             End With
