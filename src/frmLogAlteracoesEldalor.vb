@@ -68,6 +68,9 @@ Public Class frmLogAlteracoesEldalor
         End Try
 
         Dim id As Integer = 1
+        ' The names come as "<id>/<file>" and are saved under the same path in the temp folder,
+        ' which may not hold the sheet's folder yet.
+        IO.Directory.CreateDirectory(cFTP.pastatemp & id_eldalor)
 
         For Each st In listFiles
             Dim file As String = Replace(Replace(st.ToString, id_eldalor & "_", ""), id_eldalor & "/", "")

@@ -216,7 +216,9 @@ Public Class Eldalor2SalvarTests
             Dim f = AbreEldalor2(2300)
             Try
                 f.TabControl1.SelectedTab = f.tpgVitrine
+                f.txtPalavrasChave.Text = "bonecos e bonecas, vinil"
                 f.btnGerarSEO.PerformClick()
+                Assert.StartsWith("bonecos e bonecas,vinil,", f.txtPalavrasChave.Text)
                 f.btnSalvarSEO.PerformClick()
                 Assert.Equal({"Dados de SEO gerados com sucesso!", "SEO Salvo com sucesso."}, cx.Textos)
                 Assert.Contains("ref2300", Escalar("SELECT palavras_chave FROM sim_ficha_analise_produto_02 WHERE id=2300"))
@@ -240,6 +242,25 @@ Public Class Eldalor2SalvarTests
                 f.btnSolicitarAlteracao.PerformClick()
                 Assert.Equal(1, Escalar("SELECT alterar_finalizada FROM sim_ficha_analise_produto_02 WHERE id=2300"))
                 Assert.False(f.btnSolicitarAlteracao.Visible)
+            Finally
+                f.Dispose()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeParaDoSkuSemTamanhoNaListaGravaACor()
+        ' The ERP's size XGG is not among the licensee's sizes, so the SKU's size cell stays empty.
+        InsereFicha(2500, 1)
+        Executar("INSERT INTO size (id, name, active) VALUES (2500, 'XGG', true) ON CONFLICT (id) DO NOTHING")
+        Executar("UPDATE sim_fpa02_produto SET size_id=2500, corview='AZ', tamanhoview='EXTRA' WHERE ean=@p0", Ean(2500, 1))
+        Executar("DELETE FROM sim_fpa_de_para WHERE de IN ('AZ', 'EXTRA')")
+        Using cx As New Caixas()
+            Dim f = AbreEldalor2(2500)
+            Try
+                Assert.Contains(f.dtgSKUs.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells(f.cTamanho.Index).Value Is Nothing)
+                f.atualizaDeParaSKU()
+                Assert.Equal("COR|AZUL", Escalar("SELECT string_agg(campo || '|' || para, ',') FROM sim_fpa_de_para WHERE de IN ('AZ', 'EXTRA')"))
             Finally
                 f.Dispose()
             End Try

@@ -74,10 +74,10 @@ Public Class FotosVtexTests
                            "cores (cor, descricao) VALUES (3001, 'AZUL')", "cores (cor, descricao) VALUES (3002, 'PRETO')",
                            "codigo_barras (barra, produto, cor, tamanho, estampa) VALUES ('7893000000010', 3001, 3001, 'P', 0)",
                            "codigo_barras (barra, produto, cor, tamanho, estampa) VALUES ('7893000000027', 3001, 3001, 'M', 0)",
-                           "codigo_barras (barra, produto, cor, tamanho, estampa) VALUES ('7893000000034', 3001, 3002, 'P', 0)",
                            "vitrine_produtos_sku (vitrine_produto_sku, vitrine, produto, cor, tamanho, estampa) VALUES (3101, 2, 3001, 3001, 'P', 0)",
                            "vitrine_produtos_sku (vitrine_produto_sku, vitrine, produto, cor, tamanho, estampa) VALUES (3102, 2, 3001, 3001, 'M', 0)",
-                           "vitrine_produtos_sku (vitrine_produto_sku, vitrine, produto, cor, tamanho, estampa) VALUES (3103, 2, 3001, 3002, 'P', 0)"}
+                           "vitrine_produtos_sku (vitrine_produto_sku, vitrine, produto, cor, tamanho, estampa) VALUES (3103, 2, 3001, 3002, 'P', 0)",
+                           "vitrine_produtos_sku (vitrine_produto_sku, vitrine, produto, cor, tamanho, estampa) VALUES (3104, 2, 3001, 3002, 'M', 0)"}
             Erp("INSERT INTO " & linha)
         Next
         ' As publishing leaves them: the sheet's folder and the official folder (plus another reference's image).
@@ -93,7 +93,9 @@ Public Class FotosVtexTests
         Dim azul = {"REF3001_AZUL_1.jpg|True|" & cFTP.urlImagens & "REF3001_AZUL_1.jpg", "REF3001_AZUL_2.jpg|False|" & cFTP.urlImagens & "REF3001_AZUL_2.jpg"}
         Assert.Equal(azul, Arquivos(3101))
         Assert.Equal(azul, Arquivos(3102))
+        ' The two PRETO SKUs have no barcode row: each takes its own colour's image.
         Assert.Equal({"REF3001_PRETO_1.jpg|True|" & cFTP.urlImagens & "REF3001_PRETO_1.jpg"}, Arquivos(3103))
+        Assert.Equal({"REF3001_PRETO_1.jpg|True|" & cFTP.urlImagens & "REF3001_PRETO_1.jpg"}, Arquivos(3104))
     End Sub
 
     <Fact>

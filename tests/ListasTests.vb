@@ -108,6 +108,10 @@ Public Class ListasTests
         Executar("SELECT atualizacapaprodutoaud(@p0, 1)", id)
         Executar("UPDATE sim_ficha_analise_produto_02 SET descricao='DEPOIS' WHERE id=@p0", id)
         Executar("SELECT atualizacapaprodutoaud(@p0, 1)", id)
+        ' Two publishes of AZUL's images 1 and 2, as the log folder lists them (by name).
+        For Each nome In {"REF_AZUL_1_20250102_101010.jpg", "REF_AZUL_1_20250203_090000.jpg", "REF_AZUL_2_20250102_101011.jpg", "REF_AZUL_2_20250203_090001.jpg"}
+            EnviaFtp(New CfgFTP().ftpFolderLog & id & "/", nome)
+        Next
 
         Dim menu = MenuDoUsuario(1)
         Using New Caixas()
@@ -120,6 +124,8 @@ Public Class ListasTests
             Assert.Equal({"1", "2"}, Coluna(log.dtgDados, "cRev"))
             Assert.Equal({"ANTES", "DEPOIS"}, Coluna(log.dtgDados, "cDescricao"))
             Assert.Equal("Administrador", log.dtgDados.Rows(1).Cells("cUsuario").Value)
+            Assert.Equal({"REF_AZUL_2_20250102_101011.jpg", "REF_AZUL_2_20250203_090001.jpg"},
+                         log.dtgImgs.Rows.Cast(Of DataGridViewRow).Select(Function(r) IO.Path.GetFileName(r.Cells("iImg2").Tag)).ToArray())
 
             GetType(frmLogAlteracoesEldalor).GetMethod("dtgDados_CellClick", BindingFlags.NonPublic Or BindingFlags.Instance).
                 Invoke(log, {log.dtgDados, New DataGridViewCellEventArgs(0, 1)})
