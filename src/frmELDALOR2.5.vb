@@ -292,14 +292,14 @@ Partial Public Class frmELDALOR2
                     erroAtributo = True
                 End If
             End If
-            If mCInt(CType(dtgSKUs.Item(cCor.Index, i).Value, MeuItemData).Valor) = 0 Then
+            If mCInt(CType(dtgSKUs.Item(cCor.Index, i).Value, MeuItemData)?.Valor) = 0 Then
                 If analise Then
                     validaEldalor &= "Cor inválida no ean " & dtgSKUs.Item(cEan.Index, i).Value & "." & vbNewLine
                 Else
                     erroAtributo = True
                 End If
             End If
-            If mCInt(CType(dtgSKUs.Item(cTamanho.Index, i).Value, MeuItemData).Valor) = 0 Then
+            If mCInt(CType(dtgSKUs.Item(cTamanho.Index, i).Value, MeuItemData)?.Valor) = 0 Then
                 If analise Then
                     validaEldalor &= "Tamanho inválido no ean " & dtgSKUs.Item(cEan.Index, i).Value & "." & vbNewLine
                 Else

@@ -259,8 +259,9 @@ Public Class Eldalor2SalvarTests
             Dim f = AbreEldalor2(2500)
             Try
                 Assert.Contains(f.dtgSKUs.Rows.Cast(Of DataGridViewRow), Function(r) r.Cells(f.cTamanho.Index).Value Is Nothing)
-                f.atualizaDeParaSKU()
+                f.btnSalvarEldalor.PerformClick()
                 Assert.Equal("COR|AZUL", Escalar("SELECT string_agg(campo || '|' || para, ',') FROM sim_fpa_de_para WHERE de IN ('AZ', 'EXTRA')"))
+                Assert.Equal("Atributo/Imagem", Escalar("SELECT pendencia FROM sim_ficha_analise_produto_02 WHERE id=2500"))
             Finally
                 f.Dispose()
             End Try
