@@ -67,15 +67,11 @@ Public Class frmLogAlteracoesEldalor
             Exit Sub
         End Try
 
-        Dim id As Integer = 1
         ' The names come as "<id>/<file>" and are saved under the same path in the temp folder,
         ' which may not hold the sheet's folder yet.
         IO.Directory.CreateDirectory(cFTP.pastatemp & id_eldalor)
 
         For Each st In listFiles
-            Dim file As String = Replace(Replace(st.ToString, id_eldalor & "_", ""), id_eldalor & "/", "")
-            Dim agora As String = Now.Year & Now.Month.ToString.PadLeft(2, "0") & Now.Day.ToString.PadLeft(2, "0") & "_" & Now.Hour.ToString.PadLeft(2, "0") & Now.Minute.ToString.PadLeft(2, "0") & Now.Second.ToString.PadLeft(2, "0")
-            Dim nomeArq As String = Replace(Replace(Replace(st.ToString, id_eldalor & "_", ""), id_eldalor & "/", ""), ".jpg", "") & "_" & agora & ".jpg"
             Try
                 ' The download fails when an earlier opening already brought the file (the log
                 ' copies never change); a file that is not here either is left out of the grid.
