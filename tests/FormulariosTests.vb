@@ -1,4 +1,4 @@
-''' <summary>Each form of the first commit builds its controls and resources (needs a display: run under Xvfb).</summary>
+''' <summary>Each form here builds its controls and resources (needs a display: run under Xvfb).</summary>
 Public Class FormulariosTests
 
     <Fact>
