@@ -552,15 +552,15 @@ Public Class frmMenu
     ''' click on a child control is raised on that child, not on the panel.
     ''' </summary>
     Public Sub criaPainelAlerarFinalizadas(x As Integer, y As Integer)
-        ' emergencial
-        Dim pnlEmergencial As Panel = New Panel
-        With pnlEmergencial
+        ' solic. alterar
+        Dim pnlAlterarFinalizadas As Panel = New Panel
+        With pnlAlterarFinalizadas
             .Location = New Point(x, y)
             .BackColor = Color.Goldenrod
             .Size = New Size(larguraPainelGrande, alturaPainelGrande)
         End With
-        Dim lblEmergencialIcon As Label = New Label
-        With lblEmergencialIcon
+        Dim lblAlterarFinalizadasIcon As Label = New Label
+        With lblAlterarFinalizadasIcon
             .AutoSize = True
             .Text = "Solic. Alterar"
             .ForeColor = Color.White
@@ -568,34 +568,34 @@ Public Class frmMenu
             .Location = New Point(xInicialLabelPainel, yInicialLabelPainel)
             .TextAlign = ContentAlignment.TopCenter
         End With
-        pnlEmergencial.Controls.Add(lblEmergencialIcon)
-        Dim lblEmergencial As Label = New Label
-        With lblEmergencial
+        pnlAlterarFinalizadas.Controls.Add(lblAlterarFinalizadasIcon)
+        Dim lblAlterarFinalizadas As Label = New Label
+        With lblAlterarFinalizadas
             .Location = New Point(xInicialLabelQtde, yInicialLabelQtde)
             .Text = alterarFinalizadas
             .TextAlign = ContentAlignment.MiddleCenter
             .AutoSize = False
-            .Size = New Size(pnlEmergencial.Width, alturaLabelQtde)
+            .Size = New Size(pnlAlterarFinalizadas.Width, alturaLabelQtde)
             .Font = New Font("Trebuchet MS", tamanhoFonteQtde, FontStyle.Bold)
             .ForeColor = Color.White
         End With
-        pnlEmergencial.Controls.Add(lblEmergencial)
-        AddHandler pnlEmergencial.Click, AddressOf Me.abreConsultaAlterar
-        AddHandler lblEmergencial.Click, AddressOf Me.abreConsultaAlterar
-        AddHandler lblEmergencialIcon.Click, AddressOf Me.abreConsultaAlterar
-        Me.Controls.Add(pnlEmergencial)
+        pnlAlterarFinalizadas.Controls.Add(lblAlterarFinalizadas)
+        AddHandler pnlAlterarFinalizadas.Click, AddressOf Me.abreConsultaAlterar
+        AddHandler lblAlterarFinalizadas.Click, AddressOf Me.abreConsultaAlterar
+        AddHandler lblAlterarFinalizadasIcon.Click, AddressOf Me.abreConsultaAlterar
+        Me.Controls.Add(pnlAlterarFinalizadas)
     End Sub
 
     Public Sub criaPainelAleracoesAprovadas(x As Integer, y As Integer)
-        ' emergencial
-        Dim pnlEmergencial As Panel = New Panel
-        With pnlEmergencial
+        ' alt. aprovada
+        Dim pnlAlteracoesAprovadas As Panel = New Panel
+        With pnlAlteracoesAprovadas
             .Location = New Point(x, y)
             .BackColor = Color.LightSeaGreen
             .Size = New Size(larguraPainelGrande, alturaPainelGrande)
         End With
-        Dim lblEmergencialIcon As Label = New Label
-        With lblEmergencialIcon
+        Dim lblAlteracoesAprovadasIcon As Label = New Label
+        With lblAlteracoesAprovadasIcon
             .AutoSize = True
             .Text = "Alt. Aprovada"
             .ForeColor = Color.White
@@ -603,34 +603,34 @@ Public Class frmMenu
             .Location = New Point(xInicialLabelPainel, yInicialLabelPainel)
             .TextAlign = ContentAlignment.TopCenter
         End With
-        pnlEmergencial.Controls.Add(lblEmergencialIcon)
-        Dim lblEmergencial As Label = New Label
-        With lblEmergencial
+        pnlAlteracoesAprovadas.Controls.Add(lblAlteracoesAprovadasIcon)
+        Dim lblAlteracoesAprovadas As Label = New Label
+        With lblAlteracoesAprovadas
             .Location = New Point(xInicialLabelQtde, yInicialLabelQtde)
             .Text = alteracoesAprovadas
             .TextAlign = ContentAlignment.MiddleCenter
             .AutoSize = False
-            .Size = New Size(pnlEmergencial.Width, alturaLabelQtde)
+            .Size = New Size(pnlAlteracoesAprovadas.Width, alturaLabelQtde)
             .Font = New Font("Trebuchet MS", tamanhoFonteQtde, FontStyle.Bold)
             .ForeColor = Color.White
         End With
-        pnlEmergencial.Controls.Add(lblEmergencial)
-        AddHandler pnlEmergencial.Click, AddressOf Me.abreConsultaAlterarAprov
-        AddHandler lblEmergencial.Click, AddressOf Me.abreConsultaAlterarAprov
-        AddHandler lblEmergencialIcon.Click, AddressOf Me.abreConsultaAlterarAprov
-        Me.Controls.Add(pnlEmergencial)
+        pnlAlteracoesAprovadas.Controls.Add(lblAlteracoesAprovadas)
+        AddHandler pnlAlteracoesAprovadas.Click, AddressOf Me.abreConsultaAlterarAprov
+        AddHandler lblAlteracoesAprovadas.Click, AddressOf Me.abreConsultaAlterarAprov
+        AddHandler lblAlteracoesAprovadasIcon.Click, AddressOf Me.abreConsultaAlterarAprov
+        Me.Controls.Add(pnlAlteracoesAprovadas)
     End Sub
 
     Public Sub criaPainelEmInclusao(x As Integer, y As Integer)
-        ' emergencial
-        Dim pnlEmergencial As Panel = New Panel
-        With pnlEmergencial
+        ' em inclusão
+        Dim pnlEmInclusao As Panel = New Panel
+        With pnlEmInclusao
             .Location = New Point(x, y)
             .BackColor = Color.DarkOrange
             .Size = New Size(larguraPainelGrande, alturaPainelGrande)
         End With
-        Dim lblEmergencialIcon As Label = New Label
-        With lblEmergencialIcon
+        Dim lblEmInclusaoIcon As Label = New Label
+        With lblEmInclusaoIcon
             .AutoSize = True
             .Text = "Em Inclusão"
             .ForeColor = Color.White
@@ -638,34 +638,34 @@ Public Class frmMenu
             .Location = New Point(xInicialLabelPainel, yInicialLabelPainel)
             .TextAlign = ContentAlignment.TopCenter
         End With
-        pnlEmergencial.Controls.Add(lblEmergencialIcon)
-        Dim lblEmergencial As Label = New Label
-        With lblEmergencial
+        pnlEmInclusao.Controls.Add(lblEmInclusaoIcon)
+        Dim lblEmInclusao As Label = New Label
+        With lblEmInclusao
             .Location = New Point(xInicialLabelQtde, yInicialLabelQtde)
             .Text = contaEmInclusao
             .TextAlign = ContentAlignment.MiddleCenter
             .AutoSize = False
-            .Size = New Size(pnlEmergencial.Width, alturaLabelQtde)
+            .Size = New Size(pnlEmInclusao.Width, alturaLabelQtde)
             .Font = New Font("Trebuchet MS", tamanhoFonteQtde, FontStyle.Bold)
             .ForeColor = Color.White
         End With
-        pnlEmergencial.Controls.Add(lblEmergencial)
-        AddHandler pnlEmergencial.Click, AddressOf Me.abreConsultaEmIncusao
-        AddHandler lblEmergencial.Click, AddressOf Me.abreConsultaEmIncusao
-        AddHandler lblEmergencialIcon.Click, AddressOf Me.abreConsultaEmIncusao
-        Me.Controls.Add(pnlEmergencial)
+        pnlEmInclusao.Controls.Add(lblEmInclusao)
+        AddHandler pnlEmInclusao.Click, AddressOf Me.abreConsultaEmIncusao
+        AddHandler lblEmInclusao.Click, AddressOf Me.abreConsultaEmIncusao
+        AddHandler lblEmInclusaoIcon.Click, AddressOf Me.abreConsultaEmIncusao
+        Me.Controls.Add(pnlEmInclusao)
     End Sub
 
     Public Sub criaPainelEmAprovacao(x As Integer, y As Integer)
-        ' emergencial
-        Dim pnlEmergencial As Panel = New Panel
-        With pnlEmergencial
+        ' em aprovação
+        Dim pnlEmAprovacao As Panel = New Panel
+        With pnlEmAprovacao
             .Location = New Point(x, y)
             .BackColor = Color.FromArgb(250, 200, 0)
             .Size = New System.Drawing.Size(larguraPainelGrande, alturaPainelGrande)
         End With
-        Dim lblEmergencialIcon As Label = New Label
-        With lblEmergencialIcon
+        Dim lblEmAprovacaoIcon As Label = New Label
+        With lblEmAprovacaoIcon
             .AutoSize = True
             .Text = "Em Aprovação"
             .ForeColor = Color.White
@@ -673,34 +673,34 @@ Public Class frmMenu
             .Location = New Point(xInicialLabelPainel, yInicialLabelPainel)
             .TextAlign = ContentAlignment.TopCenter
         End With
-        pnlEmergencial.Controls.Add(lblEmergencialIcon)
-        Dim lblEmergencial As Label = New Label
-        With lblEmergencial
+        pnlEmAprovacao.Controls.Add(lblEmAprovacaoIcon)
+        Dim lblEmAprovacao As Label = New Label
+        With lblEmAprovacao
             .Location = New Point(xInicialLabelQtde, yInicialLabelQtde)
             .Text = contaEmAprovacao
             .TextAlign = ContentAlignment.MiddleCenter
             .AutoSize = False
-            .Size = New Size(pnlEmergencial.Width, alturaLabelQtde)
+            .Size = New Size(pnlEmAprovacao.Width, alturaLabelQtde)
             .Font = New Font("Trebuchtet MS", tamanhoFonteQtde, FontStyle.Bold)
             .ForeColor = Color.White
         End With
-        pnlEmergencial.Controls.Add(lblEmergencial)
-        AddHandler pnlEmergencial.Click, AddressOf Me.abreConsultaEmAprovacao
-        AddHandler lblEmergencialIcon.Click, AddressOf Me.abreConsultaEmAprovacao
-        AddHandler lblEmergencial.Click, AddressOf Me.abreConsultaEmAprovacao
-        Me.Controls.Add(pnlEmergencial)
+        pnlEmAprovacao.Controls.Add(lblEmAprovacao)
+        AddHandler pnlEmAprovacao.Click, AddressOf Me.abreConsultaEmAprovacao
+        AddHandler lblEmAprovacaoIcon.Click, AddressOf Me.abreConsultaEmAprovacao
+        AddHandler lblEmAprovacao.Click, AddressOf Me.abreConsultaEmAprovacao
+        Me.Controls.Add(pnlEmAprovacao)
     End Sub
 
     Public Sub criaPainelEmAnalise(x As Integer, y As Integer)
-        ' emergencial
-        Dim pnlEmergencial As Panel = New Panel
-        With pnlEmergencial
+        ' em análise
+        Dim pnlEmAnalise As Panel = New Panel
+        With pnlEmAnalise
             .Location = New Point(x, y)
             .BackColor = Color.LightSteelBlue
             .Size = New System.Drawing.Size(larguraPainelGrande, alturaPainelGrande)
         End With
-        Dim lblEmergencialIcon As Label = New Label
-        With lblEmergencialIcon
+        Dim lblEmAnaliseIcon As Label = New Label
+        With lblEmAnaliseIcon
             .AutoSize = True
             .Text = "Em Análise"
             .ForeColor = Color.White
@@ -708,22 +708,22 @@ Public Class frmMenu
             .Location = New Point(xInicialLabelPainel, yInicialLabelPainel)
             .TextAlign = ContentAlignment.TopCenter
         End With
-        pnlEmergencial.Controls.Add(lblEmergencialIcon)
-        Dim lblEmergencial As Label = New Label
-        With lblEmergencial
+        pnlEmAnalise.Controls.Add(lblEmAnaliseIcon)
+        Dim lblEmAnalise As Label = New Label
+        With lblEmAnalise
             .Location = New Point(xInicialLabelQtde, yInicialLabelQtde)
             .Text = contaEmAnalise
             .TextAlign = ContentAlignment.MiddleCenter
             .AutoSize = False
-            .Size = New Size(pnlEmergencial.Width, alturaLabelQtde)
+            .Size = New Size(pnlEmAnalise.Width, alturaLabelQtde)
             .Font = New Font("Trebuchtet MS", tamanhoFonteQtde, FontStyle.Bold)
             .ForeColor = Color.White
         End With
-        pnlEmergencial.Controls.Add(lblEmergencial)
-        AddHandler pnlEmergencial.Click, AddressOf Me.abreConsultaEmAnalise
-        AddHandler lblEmergencialIcon.Click, AddressOf Me.abreConsultaEmAnalise
-        AddHandler lblEmergencial.Click, AddressOf Me.abreConsultaEmAnalise
-        Me.Controls.Add(pnlEmergencial)
+        pnlEmAnalise.Controls.Add(lblEmAnalise)
+        AddHandler pnlEmAnalise.Click, AddressOf Me.abreConsultaEmAnalise
+        AddHandler lblEmAnaliseIcon.Click, AddressOf Me.abreConsultaEmAnalise
+        AddHandler lblEmAnalise.Click, AddressOf Me.abreConsultaEmAnalise
+        Me.Controls.Add(pnlEmAnalise)
     End Sub
 
     Public Sub criaPainelNovaEldalor(x As Integer, y As Integer)
