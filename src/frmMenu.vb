@@ -759,14 +759,14 @@ Public Class frmMenu
     End Sub
 
     Public Sub criaPainelPesquisaEldalor(x As Integer, y As Integer)
-        Dim pnlAddEldalor As Panel = New Panel
-        With pnlAddEldalor
+        Dim pnlPesquisaEldalor As Panel = New Panel
+        With pnlPesquisaEldalor
             .Location = New Point(x, y)
             .BackColor = Color.Black
             .Size = New System.Drawing.Size(larguraPainelPequeno, larguraPainelPequeno)
         End With
-        Dim lblAddEldalor As Label = New Label
-        With lblAddEldalor
+        Dim lblPesquisaEldalor As Label = New Label
+        With lblPesquisaEldalor
             .AutoSize = True
             .Text = "Pesquisar Faps 2"
             .ForeColor = Color.White
@@ -774,19 +774,19 @@ Public Class frmMenu
             .Location = New Point(xInicialLabelPainel, yInicialLabelPainel)
             .TextAlign = ContentAlignment.TopCenter
         End With
-        pnlAddEldalor.Controls.Add(lblAddEldalor)
-        Dim picAddEldalor As PictureBox = New PictureBox
-        With picAddEldalor
+        pnlPesquisaEldalor.Controls.Add(lblPesquisaEldalor)
+        Dim picPesquisaEldalor As PictureBox = New PictureBox
+        With picPesquisaEldalor
             .Location = New Point(28, 20)
             .Size = New Size(64, 64)
             .SizeMode = Windows.Forms.PictureBoxSizeMode.Zoom
             .Image = My.Resources.Pesquisar
         End With
-        pnlAddEldalor.Controls.Add(picAddEldalor)
-        AddHandler pnlAddEldalor.Click, AddressOf Me.abreConsulta
-        AddHandler picAddEldalor.Click, AddressOf Me.abreConsulta
-        AddHandler lblAddEldalor.Click, AddressOf Me.abreConsulta
-        Me.Controls.Add(pnlAddEldalor)
+        pnlPesquisaEldalor.Controls.Add(picPesquisaEldalor)
+        AddHandler pnlPesquisaEldalor.Click, AddressOf Me.abreConsulta
+        AddHandler picPesquisaEldalor.Click, AddressOf Me.abreConsulta
+        AddHandler lblPesquisaEldalor.Click, AddressOf Me.abreConsulta
+        Me.Controls.Add(pnlPesquisaEldalor)
     End Sub
 
     Public Sub criaPainelRodape()
@@ -974,14 +974,14 @@ Public Class frmMenu
     End Sub
 
     Public Sub criaPainelELDALOR1Desenvolvimento(x As Integer, y As Integer)
-        Dim pnlAddEldalor As Panel = New Panel
-        With pnlAddEldalor
+        Dim pnlEldalor1Desenvolvimento As Panel = New Panel
+        With pnlEldalor1Desenvolvimento
             .Location = New Point(x, y)
             .BackColor = Color.CadetBlue
             .Size = New Size(larguraPainelGrande, alturaPainelGrande)
         End With
-        Dim lblAddEldalor As Label = New Label
-        With lblAddEldalor
+        Dim lblEldalor1Desenvolvimento As Label = New Label
+        With lblEldalor1Desenvolvimento
             .AutoSize = True
             .Text = "Desenvolvimento"
             .ForeColor = Color.White
@@ -989,33 +989,33 @@ Public Class frmMenu
             .Location = New Point(xInicialLabelPainel, yInicialLabelPainel)
             .TextAlign = ContentAlignment.TopCenter
         End With
-        pnlAddEldalor.Controls.Add(lblAddEldalor)
+        pnlEldalor1Desenvolvimento.Controls.Add(lblEldalor1Desenvolvimento)
         Dim lblDesemv As Label = New Label
         With lblDesemv
             .Location = New Point(xInicialLabelQtde, yInicialLabelQtde)
             .Text = contaELDALOR1Desenvolvimento
             .TextAlign = ContentAlignment.MiddleCenter
             .AutoSize = False
-            .Size = New Size(pnlAddEldalor.Width, alturaLabelQtde)
+            .Size = New Size(pnlEldalor1Desenvolvimento.Width, alturaLabelQtde)
             .Font = New Font("Trebuchtet MS", tamanhoFonteQtde, FontStyle.Bold)
             .ForeColor = Color.White
         End With
-        pnlAddEldalor.Controls.Add(lblDesemv)
-        AddHandler pnlAddEldalor.Click, AddressOf Me.abreConsultaELDALOR1Desenv
-        AddHandler lblAddEldalor.Click, AddressOf Me.abreConsultaELDALOR1Desenv
+        pnlEldalor1Desenvolvimento.Controls.Add(lblDesemv)
+        AddHandler pnlEldalor1Desenvolvimento.Click, AddressOf Me.abreConsultaELDALOR1Desenv
+        AddHandler lblEldalor1Desenvolvimento.Click, AddressOf Me.abreConsultaELDALOR1Desenv
         AddHandler lblDesemv.Click, AddressOf Me.abreConsultaELDALOR1Desenv
-        Me.Controls.Add(pnlAddEldalor)
+        Me.Controls.Add(pnlEldalor1Desenvolvimento)
     End Sub
 
     Public Sub criaPainelELDALOR1Aprovacao(x As Integer, y As Integer)
-        Dim pnlAddEldalor As Panel = New Panel
-        With pnlAddEldalor
+        Dim pnlEldalor1Aprovacao As Panel = New Panel
+        With pnlEldalor1Aprovacao
             .Location = New Point(x, y)
             .BackColor = Color.Navy
             .Size = New Size(larguraPainelGrande, alturaPainelGrande)
         End With
-        Dim lblAddEldalor As Label = New Label
-        With lblAddEldalor
+        Dim lblEldalor1Aprovacao As Label = New Label
+        With lblEldalor1Aprovacao
             .AutoSize = True
             .Text = "Aprovação"
             .ForeColor = Color.White
@@ -1023,22 +1023,22 @@ Public Class frmMenu
             .Location = New Point(xInicialLabelPainel, yInicialLabelPainel)
             .TextAlign = ContentAlignment.TopCenter
         End With
-        pnlAddEldalor.Controls.Add(lblAddEldalor)
+        pnlEldalor1Aprovacao.Controls.Add(lblEldalor1Aprovacao)
         Dim lblAprov As Label = New Label
         With lblAprov
             .Location = New Point(xInicialLabelQtde, yInicialLabelQtde)
             .Text = contaELDALOR1Aprovacao
             .TextAlign = ContentAlignment.MiddleCenter
             .AutoSize = False
-            .Size = New Size(pnlAddEldalor.Width, alturaLabelQtde)
+            .Size = New Size(pnlEldalor1Aprovacao.Width, alturaLabelQtde)
             .Font = New Font("Trebuchtet MS", tamanhoFonteQtde, FontStyle.Bold)
             .ForeColor = Color.White
         End With
-        pnlAddEldalor.Controls.Add(lblAprov)
-        AddHandler pnlAddEldalor.Click, AddressOf Me.abreConsultaELDALOR1Aprovacao
+        pnlEldalor1Aprovacao.Controls.Add(lblAprov)
+        AddHandler pnlEldalor1Aprovacao.Click, AddressOf Me.abreConsultaELDALOR1Aprovacao
         AddHandler lblAprov.Click, AddressOf Me.abreConsultaELDALOR1Aprovacao
-        AddHandler lblAddEldalor.Click, AddressOf Me.abreConsultaELDALOR1Aprovacao
-        Me.Controls.Add(pnlAddEldalor)
+        AddHandler lblEldalor1Aprovacao.Click, AddressOf Me.abreConsultaELDALOR1Aprovacao
+        Me.Controls.Add(pnlEldalor1Aprovacao)
     End Sub
 
     Public Sub criaPainelNovaEldalor1(x As Integer, y As Integer)
@@ -1073,14 +1073,14 @@ Public Class frmMenu
     End Sub
 
     Public Sub criaPainelPesquisaEldalor1(x As Integer, y As Integer)
-        Dim pnlAddEldalor As Panel = New Panel
-        With pnlAddEldalor
+        Dim pnlPesquisaEldalor1 As Panel = New Panel
+        With pnlPesquisaEldalor1
             .Location = New Point(x, y)
             .BackColor = Color.Black
             .Size = New Size(larguraPainelPequeno, alturaPainelPequeno)
         End With
-        Dim lblAddEldalor As Label = New Label
-        With lblAddEldalor
+        Dim lblPesquisaEldalor1 As Label = New Label
+        With lblPesquisaEldalor1
             .AutoSize = True
             .Text = "Pesquisar Faps 1"
             .ForeColor = Color.White
@@ -1088,19 +1088,19 @@ Public Class frmMenu
             .Location = New Point(xInicialLabelPainel, yInicialLabelPainel)
             .TextAlign = ContentAlignment.TopCenter
         End With
-        pnlAddEldalor.Controls.Add(lblAddEldalor)
-        Dim picAddEldalor As PictureBox = New PictureBox
-        With picAddEldalor
+        pnlPesquisaEldalor1.Controls.Add(lblPesquisaEldalor1)
+        Dim picPesquisaEldalor1 As PictureBox = New PictureBox
+        With picPesquisaEldalor1
             .Location = New Point(28, 20)
             .Size = New Size(64, 64)
             .SizeMode = Windows.Forms.PictureBoxSizeMode.Zoom
             .Image = My.Resources.Pesquisar
         End With
-        pnlAddEldalor.Controls.Add(picAddEldalor)
-        AddHandler pnlAddEldalor.Click, AddressOf Me.abreConsultaELDALOR1
-        AddHandler picAddEldalor.Click, AddressOf Me.abreConsultaELDALOR1
-        AddHandler lblAddEldalor.Click, AddressOf Me.abreConsultaELDALOR1
-        Me.Controls.Add(pnlAddEldalor)
+        pnlPesquisaEldalor1.Controls.Add(picPesquisaEldalor1)
+        AddHandler pnlPesquisaEldalor1.Click, AddressOf Me.abreConsultaELDALOR1
+        AddHandler picPesquisaEldalor1.Click, AddressOf Me.abreConsultaELDALOR1
+        AddHandler lblPesquisaEldalor1.Click, AddressOf Me.abreConsultaELDALOR1
+        Me.Controls.Add(pnlPesquisaEldalor1)
     End Sub
 
     Public Sub criaLabelProdutosNãoCadastrados()
@@ -1119,14 +1119,14 @@ Public Class frmMenu
     End Sub
 
     Public Sub criaPanelPedidosSemProdutoCadastrado(x As Integer, y As Integer)
-        Dim pnlAddEldalor As Panel = New Panel
-        With pnlAddEldalor
+        Dim pnlPedidosSemCadastro As Panel = New Panel
+        With pnlPedidosSemCadastro
             .Location = New Point(x, y)
             .BackColor = Color.IndianRed
             .Size = New Size(larguraPainelGrande, alturaPainelGrande)
         End With
-        Dim lblAddEldalor As Label = New Label
-        With lblAddEldalor
+        Dim lblPedidosSemCadastro As Label = New Label
+        With lblPedidosSemCadastro
             .AutoSize = True
             .Text = "Em Pedidos"
             .ForeColor = Color.White
@@ -1134,33 +1134,33 @@ Public Class frmMenu
             .Location = New Point(xInicialLabelPainel, yInicialLabelPainel)
             .TextAlign = ContentAlignment.TopCenter
         End With
-        pnlAddEldalor.Controls.Add(lblAddEldalor)
+        pnlPedidosSemCadastro.Controls.Add(lblPedidosSemCadastro)
         Dim lblProdutosSemCadastro As Label = New Label
         With lblProdutosSemCadastro
             .Location = New Point(xInicialLabelQtde, yInicialLabelQtde)
             .TextAlign = ContentAlignment.MiddleCenter
             .AutoSize = False
-            .Size = New Size(pnlAddEldalor.Width, alturaLabelQtde)
+            .Size = New Size(pnlPedidosSemCadastro.Width, alturaLabelQtde)
             .Font = New Font("Trebuchtet MS", IIf(contaPedidosProdutoNaoCadastrado > 999, 28, tamanhoFonteQtde), FontStyle.Bold)
             .ForeColor = Color.White
             .Text = contaPedidosProdutoNaoCadastrado
         End With
-        pnlAddEldalor.Controls.Add(lblProdutosSemCadastro)
-        AddHandler pnlAddEldalor.Click, AddressOf Me.abrePedidosProdutosNaoCadastrados
-        AddHandler lblAddEldalor.Click, AddressOf Me.abrePedidosProdutosNaoCadastrados
+        pnlPedidosSemCadastro.Controls.Add(lblProdutosSemCadastro)
+        AddHandler pnlPedidosSemCadastro.Click, AddressOf Me.abrePedidosProdutosNaoCadastrados
+        AddHandler lblPedidosSemCadastro.Click, AddressOf Me.abrePedidosProdutosNaoCadastrados
         AddHandler lblProdutosSemCadastro.Click, AddressOf Me.abrePedidosProdutosNaoCadastrados
-        Me.Controls.Add(pnlAddEldalor)
+        Me.Controls.Add(pnlPedidosSemCadastro)
     End Sub
 
     Public Sub criaPanelNotasSemProdutoCadastrado(x As Integer, y As Integer)
-        Dim pnlAddEldalor As Panel = New Panel
-        With pnlAddEldalor
+        Dim pnlNotasSemCadastro As Panel = New Panel
+        With pnlNotasSemCadastro
             .Location = New Point(x, y)
             .BackColor = Color.DarkRed
             .Size = New Size(larguraPainelGrande, alturaPainelGrande)
         End With
-        Dim lblAddEldalor As Label = New Label
-        With lblAddEldalor
+        Dim lblNotasSemCadastro As Label = New Label
+        With lblNotasSemCadastro
             .AutoSize = True
             .Text = "Em Notas"
             .ForeColor = Color.White
@@ -1168,24 +1168,24 @@ Public Class frmMenu
             .Location = New Point(xInicialLabelPainel, yInicialLabelPainel)
             .TextAlign = ContentAlignment.TopCenter
         End With
-        pnlAddEldalor.Controls.Add(lblAddEldalor)
+        pnlNotasSemCadastro.Controls.Add(lblNotasSemCadastro)
         Dim lblProdutosSemCadastro As Label = New Label
         With lblProdutosSemCadastro
             .Location = New Point(xInicialLabelQtde, yInicialLabelQtde)
             .TextAlign = ContentAlignment.MiddleCenter
             .AutoSize = False
-            .Size = New Size(pnlAddEldalor.Width, alturaLabelQtde)
+            .Size = New Size(pnlNotasSemCadastro.Width, alturaLabelQtde)
             ' The count font drops from 36 to 28 points once the count reaches 1000, giving four
             ' digits more room in the 120-pixel tile.
             .Font = New Font("Trebuchtet MS", IIf(contaNotasProdutoNaoCadastrado > 999, 28, tamanhoFonteQtde), FontStyle.Bold)
             .ForeColor = Color.White
             .Text = contaNotasProdutoNaoCadastrado
         End With
-        pnlAddEldalor.Controls.Add(lblProdutosSemCadastro)
-        AddHandler pnlAddEldalor.Click, AddressOf Me.abreNotasProdutosNaoCadastrados
-        AddHandler lblAddEldalor.Click, AddressOf Me.abreNotasProdutosNaoCadastrados
+        pnlNotasSemCadastro.Controls.Add(lblProdutosSemCadastro)
+        AddHandler pnlNotasSemCadastro.Click, AddressOf Me.abreNotasProdutosNaoCadastrados
+        AddHandler lblNotasSemCadastro.Click, AddressOf Me.abreNotasProdutosNaoCadastrados
         AddHandler lblProdutosSemCadastro.Click, AddressOf Me.abreNotasProdutosNaoCadastrados
-        Me.Controls.Add(pnlAddEldalor)
+        Me.Controls.Add(pnlNotasSemCadastro)
     End Sub
 
     Public Sub criaLabelImportar()
@@ -1204,14 +1204,14 @@ Public Class frmMenu
     End Sub
 
     Public Sub criaPanelImportarEldalor(x As Integer, y As Integer)
-        Dim pnlAddEldalor As Panel = New Panel
-        With pnlAddEldalor
+        Dim pnlImportarEldalor As Panel = New Panel
+        With pnlImportarEldalor
             .Location = New Point(x, y)
             .BackColor = Color.GhostWhite
             .Size = New Size(larguraPainelGrande, alturaPainelGrande)
         End With
-        Dim lblAddEldalor As Label = New Label
-        With lblAddEldalor
+        Dim lblImportarEldalor As Label = New Label
+        With lblImportarEldalor
             .AutoSize = True
             .Text = "Produtos"
             .ForeColor = Color.Black
@@ -1219,30 +1219,30 @@ Public Class frmMenu
             .Location = New Point(xInicialLabelPainel, yInicialLabelPainel)
             .TextAlign = ContentAlignment.TopCenter
         End With
-        pnlAddEldalor.Controls.Add(lblAddEldalor)
-        Dim picAddEldalor As PictureBox = New PictureBox
-        With picAddEldalor
+        pnlImportarEldalor.Controls.Add(lblImportarEldalor)
+        Dim picImportarEldalor As PictureBox = New PictureBox
+        With picImportarEldalor
             .Location = New Point(28, 20)
             .Size = New Size(64, 64)
             .SizeMode = Windows.Forms.PictureBoxSizeMode.Zoom
             .Image = My.Resources.excel
         End With
-        pnlAddEldalor.Controls.Add(picAddEldalor)
-        AddHandler pnlAddEldalor.Click, AddressOf Me.abreImportacaoEldalor
-        AddHandler lblAddEldalor.Click, AddressOf Me.abreImportacaoEldalor
-        AddHandler picAddEldalor.Click, AddressOf Me.abreImportacaoEldalor
-        Me.Controls.Add(pnlAddEldalor)
+        pnlImportarEldalor.Controls.Add(picImportarEldalor)
+        AddHandler pnlImportarEldalor.Click, AddressOf Me.abreImportacaoEldalor
+        AddHandler lblImportarEldalor.Click, AddressOf Me.abreImportacaoEldalor
+        AddHandler picImportarEldalor.Click, AddressOf Me.abreImportacaoEldalor
+        Me.Controls.Add(pnlImportarEldalor)
     End Sub
 
     Public Sub criaPanelImportarPreco(x As Integer, y As Integer)
-        Dim pnlAddEldalor As Panel = New Panel
-        With pnlAddEldalor
+        Dim pnlImportarPreco As Panel = New Panel
+        With pnlImportarPreco
             .Location = New Point(x, y)
             .BackColor = Color.White
             .Size = New Size(larguraPainelGrande, alturaPainelGrande)
         End With
-        Dim lblAddEldalor As Label = New Label
-        With lblAddEldalor
+        Dim lblImportarPreco As Label = New Label
+        With lblImportarPreco
             .AutoSize = True
             .Text = "Preços"
             .ForeColor = Color.Black
@@ -1250,19 +1250,19 @@ Public Class frmMenu
             .Location = New Point(xInicialLabelPainel, yInicialLabelPainel)
             .TextAlign = ContentAlignment.TopCenter
         End With
-        pnlAddEldalor.Controls.Add(lblAddEldalor)
-        Dim picAddEldalor As PictureBox = New PictureBox
-        With picAddEldalor
+        pnlImportarPreco.Controls.Add(lblImportarPreco)
+        Dim picImportarPreco As PictureBox = New PictureBox
+        With picImportarPreco
             .Location = New Point(28, 20)
             .Size = New Size(64, 64)
             .SizeMode = Windows.Forms.PictureBoxSizeMode.Zoom
             .Image = My.Resources.excel
         End With
-        pnlAddEldalor.Controls.Add(picAddEldalor)
-        AddHandler pnlAddEldalor.Click, AddressOf Me.abreImportacaoPreco
-        AddHandler lblAddEldalor.Click, AddressOf Me.abreImportacaoPreco
-        AddHandler picAddEldalor.Click, AddressOf Me.abreImportacaoPreco
-        Me.Controls.Add(pnlAddEldalor)
+        pnlImportarPreco.Controls.Add(picImportarPreco)
+        AddHandler pnlImportarPreco.Click, AddressOf Me.abreImportacaoPreco
+        AddHandler lblImportarPreco.Click, AddressOf Me.abreImportacaoPreco
+        AddHandler picImportarPreco.Click, AddressOf Me.abreImportacaoPreco
+        Me.Controls.Add(pnlImportarPreco)
     End Sub
 
     Public Sub criaLabelSuporte()
@@ -1281,14 +1281,14 @@ Public Class frmMenu
     End Sub
 
     Public Sub criaPanelSuporteManual(x As Integer, y As Integer)
-        Dim pnlAddEldalor As Panel = New Panel
-        With pnlAddEldalor
+        Dim pnlSuporteManual As Panel = New Panel
+        With pnlSuporteManual
             .Location = New Point(x, y)
             .BackColor = Color.LightBlue
             .Size = New Size(larguraPainelGrande, alturaPainelGrande)
         End With
-        Dim lblAddEldalor As Label = New Label
-        With lblAddEldalor
+        Dim lblSuporteManual As Label = New Label
+        With lblSuporteManual
             .AutoSize = True
             .Text = "Manual"
             .ForeColor = Color.Black
@@ -1296,30 +1296,30 @@ Public Class frmMenu
             .Location = New Point(xInicialLabelPainel, yInicialLabelPainel)
             .TextAlign = ContentAlignment.TopCenter
         End With
-        pnlAddEldalor.Controls.Add(lblAddEldalor)
-        Dim picAddEldalor As PictureBox = New PictureBox
-        With picAddEldalor
+        pnlSuporteManual.Controls.Add(lblSuporteManual)
+        Dim picSuporteManual As PictureBox = New PictureBox
+        With picSuporteManual
             .Location = New Point(28, 20)
             .Size = New Size(64, 64)
             .SizeMode = Windows.Forms.PictureBoxSizeMode.Zoom
             .Image = My.Resources.book_64
         End With
-        pnlAddEldalor.Controls.Add(picAddEldalor)
-        AddHandler pnlAddEldalor.Click, AddressOf Me.abreSuporteManual
-        AddHandler lblAddEldalor.Click, AddressOf Me.abreSuporteManual
-        AddHandler picAddEldalor.Click, AddressOf Me.abreSuporteManual
-        Me.Controls.Add(pnlAddEldalor)
+        pnlSuporteManual.Controls.Add(picSuporteManual)
+        AddHandler pnlSuporteManual.Click, AddressOf Me.abreSuporteManual
+        AddHandler lblSuporteManual.Click, AddressOf Me.abreSuporteManual
+        AddHandler picSuporteManual.Click, AddressOf Me.abreSuporteManual
+        Me.Controls.Add(pnlSuporteManual)
     End Sub
 
     Public Sub criaPanelSuporteVideo(x As Integer, y As Integer)
-        Dim pnlAddEldalor As Panel = New Panel
-        With pnlAddEldalor
+        Dim pnlSuporteVideo As Panel = New Panel
+        With pnlSuporteVideo
             .Location = New Point(x, y)
             .BackColor = Color.LightSteelBlue
             .Size = New Size(larguraPainelGrande, alturaPainelGrande)
         End With
-        Dim lblAddEldalor As Label = New Label
-        With lblAddEldalor
+        Dim lblSuporteVideo As Label = New Label
+        With lblSuporteVideo
             .AutoSize = True
             .Text = "Vídeo"
             .ForeColor = Color.Black
@@ -1327,19 +1327,19 @@ Public Class frmMenu
             .Location = New Point(xInicialLabelPainel, yInicialLabelPainel)
             .TextAlign = ContentAlignment.TopCenter
         End With
-        pnlAddEldalor.Controls.Add(lblAddEldalor)
-        Dim picAddEldalor As PictureBox = New PictureBox
-        With picAddEldalor
+        pnlSuporteVideo.Controls.Add(lblSuporteVideo)
+        Dim picSuporteVideo As PictureBox = New PictureBox
+        With picSuporteVideo
             .Location = New Point(28, 20)
             .Size = New Size(64, 64)
             .SizeMode = Windows.Forms.PictureBoxSizeMode.Zoom
             .Image = My.Resources.video_play_4_64
         End With
-        pnlAddEldalor.Controls.Add(picAddEldalor)
-        AddHandler pnlAddEldalor.Click, AddressOf Me.abreSuporteVideo
-        AddHandler lblAddEldalor.Click, AddressOf Me.abreSuporteVideo
-        AddHandler picAddEldalor.Click, AddressOf Me.abreSuporteVideo
-        Me.Controls.Add(pnlAddEldalor)
+        pnlSuporteVideo.Controls.Add(picSuporteVideo)
+        AddHandler pnlSuporteVideo.Click, AddressOf Me.abreSuporteVideo
+        AddHandler lblSuporteVideo.Click, AddressOf Me.abreSuporteVideo
+        AddHandler picSuporteVideo.Click, AddressOf Me.abreSuporteVideo
+        Me.Controls.Add(pnlSuporteVideo)
     End Sub
 
     ''' <summary>
