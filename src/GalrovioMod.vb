@@ -872,7 +872,7 @@ Module GalrovioMod
         End If
 
         For Each Licenciado In licenciados
-            Dim inserir As Boolean = False
+            Dim pendenciaAberta As Boolean = False
 
             strSQL = "SELECT COUNT(id) FROM sim_pendencias WHERE tipo='TABELA PREÇO' AND sim_referencia=@referencia AND sim_databaixa IS NULL"
 
@@ -883,13 +883,13 @@ Module GalrovioMod
 
             Do While dtr.Read
                 If mCInt(dtr(0)) > 0 Then
-                    inserir = True
+                    pendenciaAberta = True
                 End If
             Loop
 
             dtr.Close()
 
-            If Not inserir Then
+            If Not pendenciaAberta Then
                 Try
                     strSQL = "INSERT INTO sim_pendencias (id, sim_tipo, sim_referencia, sim_descricao, sim_prazo, sim_responsaveis, sim_dataabertura)" & vbNewLine
                     strSQL = strSQL & "VALUES (" & Contador & ", 'TABELA PREÇO', " & cSQLString(Licenciado & "-" & getNomeLicenciadoID(conexao, Licenciado)) & ", 'Itens pendentes para importação da tabela de preço.'," & cDateSQL(Today.AddDays(3)) & ", " & cSQLString(Responsaveis) & ", " & cDateSQL(Today) & ")"
