@@ -1109,7 +1109,7 @@ Public Class frmCadastrarProduto
     ''' </summary>
     Private Sub btnAdicionar_Click(sender As Object, e As EventArgs)
 
-        Dim inserir As Boolean = False
+        Dim limiteAtingido As Boolean = False
 
         Using conn = ConexaoDB.GetConnection
             conn.Open()
@@ -1118,13 +1118,13 @@ Public Class frmCadastrarProduto
             Using drTotal As IDataReader = getReader(conn, strSQL)
                 While drTotal.Read
                     If mCInt(drTotal(0)) >= 5 Then
-                        inserir = True
+                        limiteAtingido = True
                     End If
                 End While
                 drTotal.Close()
             End Using
 
-            If inserir Then
+            If limiteAtingido Then
                 MsgBox("São permitidas apenas 5 imagens por refeência.", vbCritical, "Erro")
                 Exit Sub
             End If
