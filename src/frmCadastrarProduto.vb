@@ -690,8 +690,8 @@ Public Class frmCadastrarProduto
 
                                     dicNovo.Add("nomearquivo", cSQLString(UCase(nome)))
 
-                                    Dim sql = SalvarSql(conn, dicIdAtual, dicNovo, strTabela, True)
-                                    If sql <> "" Then Throw New Exception(sql)
+                                    Dim erroSql = SalvarSql(conn, dicIdAtual, dicNovo, strTabela, True)
+                                    If erroSql <> "" Then Throw New Exception(erroSql)
 
                                     dtgAnexos("nomeArquivo", e.RowIndex).Value = UCase(nome)
 
@@ -708,8 +708,8 @@ Public Class frmCadastrarProduto
 
                                             dicNovo.Add("nomearquivo", cSQLString(UCase(nome)))
 
-                                            Dim sql = SalvarSql(conn, dicIdAtual, dicNovo, strTabela, True)
-                                            If sql <> "" Then Throw New Exception(sql)
+                                            Dim erroSql = SalvarSql(conn, dicIdAtual, dicNovo, strTabela, True)
+                                            If erroSql <> "" Then Throw New Exception(erroSql)
 
                                             dtgAnexos("nomeArquivo", e.RowIndex).Value = UCase(nome)
 
