@@ -3,10 +3,10 @@ Module Ultis
         Dim ret As Boolean = False
         Dim L_V1 As Double = mCDecCulture(valor1, "N3")
         Dim L_V2 As Double = mCDecCulture(valor2, "N3")
-        Dim valteste = L_V1 - L_V2
+        Dim diferenca = L_V1 - L_V2
         ' Both sides are first rounded to three decimals, and a gap of up to 0.02 still counts as
         ' equal. For example, 10.00 and "10,015" differ by 0.015.
-        If valteste = 0 Or Math.Abs(valteste) <= 0.02 Then
+        If diferenca = 0 Or Math.Abs(diferenca) <= 0.02 Then
             ret = True
         End If
         Return ret
