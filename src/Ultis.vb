@@ -47,7 +47,7 @@ Module Ultis
 
     Public Function mCDecCulture(valor As Object, formato As String) As Double
         Dim ret As Double = 0
-        Dim ret2 As String = String.Empty
+        Dim textoFormatado As String = String.Empty
         Try
             If valor Is Nothing Or valor Is DBNull.Value Then : Return 0 : End If
             Dim Val1 As Decimal = 0
@@ -85,8 +85,8 @@ Module Ultis
             ' Formatting rounds to formato, and the text is parsed back in the current culture, so
             ' formato must produce text that culture can read. With comma decimals, N3 turns
             ' 2.34567 into "2,346", then 2.346.
-            ret2 = Val1.ToString(formato)
-            ret = Convert.ToDouble(Decimal.Parse(ret2))
+            textoFormatado = Val1.ToString(formato)
+            ret = Convert.ToDouble(Decimal.Parse(textoFormatado))
         Catch ex As Exception
             Return 0
         End Try
