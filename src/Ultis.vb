@@ -3,10 +3,10 @@ Module Ultis
         Dim ret As Boolean = False
         Dim L_V1 As Double = mCDecCulture(valor1, "N3")
         Dim L_V2 As Double = mCDecCulture(valor2, "N3")
-        Dim valteste = L_V1 - L_V2
+        Dim diferenca = L_V1 - L_V2
         ' Both sides are first rounded to three decimals, and a gap of up to 0.02 still counts as
         ' equal. For example, 10.00 and "10,015" differ by 0.015.
-        If valteste = 0 Or Math.Abs(valteste) <= 0.02 Then
+        If diferenca = 0 Or Math.Abs(diferenca) <= 0.02 Then
             ret = True
         End If
         Return ret
@@ -47,7 +47,7 @@ Module Ultis
 
     Public Function mCDecCulture(valor As Object, formato As String) As Double
         Dim ret As Double = 0
-        Dim ret2 As String = String.Empty
+        Dim textoFormatado As String = String.Empty
         Try
             If valor Is Nothing Or valor Is DBNull.Value Then : Return 0 : End If
             Dim Val1 As Decimal = 0
@@ -85,8 +85,8 @@ Module Ultis
             ' Formatting rounds to formato, and the text is parsed back in the current culture, so
             ' formato must produce text that culture can read. With comma decimals, N3 turns
             ' 2.34567 into "2,346", then 2.346.
-            ret2 = Val1.ToString(formato)
-            ret = Convert.ToDouble(Decimal.Parse(ret2))
+            textoFormatado = Val1.ToString(formato)
+            ret = Convert.ToDouble(Decimal.Parse(textoFormatado))
         Catch ex As Exception
             Return 0
         End Try
