@@ -785,7 +785,6 @@ Module GalrovioMod
 
     Public Function validaRevisaoTabelaPrecoAud(conexao As NpgsqlConnection, tabelaID As Integer, produtoID As String) As String
         Dim rev As Integer = 0
-        Dim sql As String = ""
 
         strSQL = "SELECT MAX(revisao) as revisao FROM (SELECT MAX(rev) As revisao FROM sim_tabela_preco_itens_aud " & vbNewLine
         strSQL = strSQL & "WHERE sim_tabela_id=" & tabelaID & vbNewLine
