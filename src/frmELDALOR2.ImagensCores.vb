@@ -49,14 +49,14 @@ Partial Public Class frmELDALOR2
             pictBox.Tag = "SEM IMAGEM"
             ' Like treats *, ?, # and [ as pattern characters, so a colour or reference containing
             ' them changes which files match.
-            Dim zzzz As String = "_" + corSelecionada + "_" & i
+            Dim trechoNomeArquivo As String = "_" + corSelecionada + "_" & i
             If isAgrupada Then
-                zzzz = referenciaSelecionada & "_" & corSelecionada & "_" & i
+                trechoNomeArquivo = referenciaSelecionada & "_" & corSelecionada & "_" & i
             End If
 
             For Each IMG In files
                 Try
-                    If IMG.FullName Like "*" & zzzz & "*" Then
+                    If IMG.FullName Like "*" & trechoNomeArquivo & "*" Then
                         ' The pixels are copied into a new Bitmap and the stream is closed, so the
                         ' jpg is not locked and DragDrops can rename it. A file that does not load
                         ' leaves enc False, so the slot gets "SEM IMAGEM".
