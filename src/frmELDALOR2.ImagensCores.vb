@@ -203,7 +203,7 @@ Partial Public Class frmELDALOR2
 
                 ' Slot 10 lies outside the 1 to 5 range used by the photos, so the temporary name
                 ' cannot clash with a real slot file.
-                Dim nomeArquivoIndice1 As String = idEldalor2 & "_" & referenciaSelecionada & "_" & corSelecionada & "_" & "10.jpg"
+                Dim nomeArquivoTemporario As String = idEldalor2 & "_" & referenciaSelecionada & "_" & corSelecionada & "_" & "10.jpg"
                 Dim nomeArquivoDestino1 As String = idEldalor2 & "_" & referenciaSelecionada & "_" & corSelecionada & "_" & indice1 & ".jpg"
                 Dim nomeArquivoDestino2 As String = idEldalor2 & "_" & referenciaSelecionada & "_" & corSelecionada & "_" & indice2 & ".jpg"
 
@@ -230,7 +230,7 @@ Partial Public Class frmELDALOR2
                     ' name: indice1 goes to temp, indice2 goes to indice1, then temp goes to
                     ' indice2. Each later step undoes the earlier ones if it fails, so the folder
                     ' never holds two files for one slot.
-                    My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoDestino1, nomeArquivoIndice1)
+                    My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoDestino1, nomeArquivoTemporario)
                 Catch ex As Exception
                     isSuccess = False
                 End Try
@@ -241,18 +241,18 @@ Partial Public Class frmELDALOR2
                     Catch ex As Exception
                         ' Step two failed. The temp file goes back to the indice1 name, which
                         ' restores the starting state.
-                        My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoIndice1, nomeArquivoDestino1)
+                        My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoTemporario, nomeArquivoDestino1)
                         isSuccess = False
                     End Try
                 End If
 
                 If isSuccess Then
                     Try
-                        My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoIndice1, nomeArquivoDestino2)
+                        My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoTemporario, nomeArquivoDestino2)
                     Catch ex As Exception
                         ' Step three failed. Steps two and one are undone in reverse order.
                         My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoDestino1, nomeArquivoDestino2)
-                        My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoIndice1, nomeArquivoDestino1)
+                        My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoTemporario, nomeArquivoDestino1)
                         isSuccess = False
                     End Try
                 End If
