@@ -93,9 +93,8 @@ Partial Public Class frmELDALOR2
     ' Mouse Over na Imagem
     Public Sub mouseOverPbx(sender As Object, e As EventArgs)
         Dim pbx As PictureBox = CType(sender, PictureBox)
-        ' This local shadows the drag-and-drop field indice1. The field is not touched here.
-        Dim indice1 = Replace(pbx.Name, "pbx", "")
-        Dim lbl As Label = CType(pnlImagens.Controls.Item("lbl" & indice1), Label)
+        Dim numeroPainel = Replace(pbx.Name, "pbx", "")
+        Dim lbl As Label = CType(pnlImagens.Controls.Item("lbl" & numeroPainel), Label)
         If lbl Is Nothing Then Return
         Dim objeto
         ' The Tag holds the full text. Mouse leave truncates it again.
@@ -113,9 +112,9 @@ Partial Public Class frmELDALOR2
     ' Mouse Leave na Imagem
     Public Sub mouseLeavePbx(sender As Object, e As EventArgs)
         Dim pbx As PictureBox = CType(sender, PictureBox)
-        Dim indice1 = Replace(pbx.Name, "pbx", "")
+        Dim numeroPainel = Replace(pbx.Name, "pbx", "")
 
-        Dim lbl As Label = CType(pnlImagens.Controls.Item("lbl" & indice1), Label)
+        Dim lbl As Label = CType(pnlImagens.Controls.Item("lbl" & numeroPainel), Label)
 
         If lbl Is Nothing Then Return
 
