@@ -441,19 +441,19 @@ Partial Public Class frmELDALOR2
         Try
             Dim reader As StreamReader = New StreamReader(request.GetResponse().GetResponseStream())
             Dim linha As String = reader.ReadLine()
-            Dim objReader As New System.Collections.ArrayList
+            Dim listaArquivos As New System.Collections.ArrayList
             Do While Not linha Is Nothing
-                objReader.Add(linha)
+                listaArquivos.Add(linha)
                 linha = reader.ReadLine()
             Loop
             reader.Close()
 
             Dim cont As Integer = 1
 
-            For Each linhaTratada As Object In objReader
+            For Each linhaTratada As Object In listaArquivos
                 ' Linha tratada para peg,ar o último nome (only the first "<id>_" and "<id>/" go, so a
                 ' reference that ends in the id keeps it)
-                Dim nome2 As String = Replace(Replace(linhaTratada, idEldalor2 & "_", "", 1, 1), idEldalor2 & "/", "", 1, 1)
+                Dim nomeOficial As String = Replace(Replace(linhaTratada, idEldalor2 & "_", "", 1, 1), idEldalor2 & "/", "", 1, 1)
 
                 ' Stamp format is yyyyMMdd_HHmmss. Now is read separately for each part.
                 Dim horario As String = "" & Now.Year & Now.Month.ToString.PadLeft(2, "0") & Now.Day.ToString.PadLeft(2, "0") & "_" & Now.Hour.ToString.PadLeft(2, "0") & Now.Minute.ToString.PadLeft(2, "0") & Now.Second.ToString.PadLeft(2, "0")
@@ -464,7 +464,7 @@ Partial Public Class frmELDALOR2
                 ' Baixa a imagem do ftp local pra validar no ftp de produção
                 My.Computer.Network.DownloadFile(cFTP.ftp & cFTP.ftpFolder & linhaTratada, cFTP.pastatemp & linhaTratada, cFTP.ftpLogin, cFTP.ftpPass)
                 ' Sobe pra produção
-                My.Computer.Network.UploadFile(cFTP.pastatemp & linhaTratada, cFTP.ftp & cFTP.ftpFolderOficial & nome2, cFTP.ftpLogin, cFTP.ftpPass)
+                My.Computer.Network.UploadFile(cFTP.pastatemp & linhaTratada, cFTP.ftp & cFTP.ftpFolderOficial & nomeOficial, cFTP.ftpLogin, cFTP.ftpPass)
                 ' Sobe pra log
                 My.Computer.Network.UploadFile(cFTP.pastatemp & linhaTratada, cFTP.ftp & cFTP.ftpFolderLog & idEldalor2 & "/" & nome, cFTP.ftpLogin, cFTP.ftpPass)
                 cont += 1
