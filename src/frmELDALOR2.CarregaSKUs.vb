@@ -113,21 +113,21 @@ Partial Public Class frmELDALOR2
 
             Using myReader As IDataReader = getReader(mConn, strSQL)
 
-                Dim ultRef As String = ""
+                Dim primeiraRef As String = ""
 
                 While myReader.Read
 
                     ' The first row sets the reference to compare against. If that reference is
                     ' empty, the next row sets it instead.
-                    If ultRef = "" Then
-                        ultRef = UCase(myReader("referencia") & "")
+                    If primeiraRef = "" Then
+                        primeiraRef = UCase(myReader("referencia") & "")
                     End If
 
                     ' The comparison ignores case. Any SKU whose reference differs from the first
                     ' one turns the sheet into a grouped sheet. The header fields are then
                     ' replaced by placeholders, and descriptions and releases must be checked per
                     ' SKU.
-                    If ultRef <> UCase(myReader("referencia") & "") Then
+                    If primeiraRef <> UCase(myReader("referencia") & "") Then
                         Me.isAgrupada = True
 
                         Me.txtReferencia.Enabled = False
