@@ -93,8 +93,7 @@ Partial Public Class frmELDALOR2
                     archives = mydir.GetFiles()
                     ' Uploads every local file back into the working folder, so it holds the
                     ' images copied from the final folder.
-                    For Each FileInfo_Loopvariable As FileInfo In archives
-                        Dim fi = FileInfo_Loopvariable
+                    For Each fi As FileInfo In archives
                         My.Computer.Network.UploadFile(fi.FullName, cFTP.ftp & cFTP.ftpFolderTmp & idEldalor2 & "/" & fi.Name, cFTP.ftpLogin, cFTP.ftpPass)
                     Next
                 Catch ex As Exception
