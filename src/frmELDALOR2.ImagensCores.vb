@@ -49,14 +49,14 @@ Partial Public Class frmELDALOR2
             pictBox.Tag = "SEM IMAGEM"
             ' Like treats *, ?, # and [ as pattern characters, so a colour or reference containing
             ' them changes which files match.
-            Dim zzzz As String = "_" + corSelecionada + "_" & i
+            Dim trechoNomeArquivo As String = "_" + corSelecionada + "_" & i
             If isAgrupada Then
-                zzzz = referenciaSelecionada & "_" & corSelecionada & "_" & i
+                trechoNomeArquivo = referenciaSelecionada & "_" & corSelecionada & "_" & i
             End If
 
             For Each IMG In files
                 Try
-                    If IMG.FullName Like "*" & zzzz & "*" Then
+                    If IMG.FullName Like "*" & trechoNomeArquivo & "*" Then
                         ' The pixels are copied into a new Bitmap and the stream is closed, so the
                         ' jpg is not locked and DragDrops can rename it. A file that does not load
                         ' leaves enc False, so the slot gets "SEM IMAGEM".
@@ -93,9 +93,8 @@ Partial Public Class frmELDALOR2
     ' Mouse Over na Imagem
     Public Sub mouseOverPbx(sender As Object, e As EventArgs)
         Dim pbx As PictureBox = CType(sender, PictureBox)
-        ' This local shadows the drag-and-drop field indice1. The field is not touched here.
-        Dim indice1 = Replace(pbx.Name, "pbx", "")
-        Dim lbl As Label = CType(pnlImagens.Controls.Item("lbl" & indice1), Label)
+        Dim numeroPainel = Replace(pbx.Name, "pbx", "")
+        Dim lbl As Label = CType(pnlImagens.Controls.Item("lbl" & numeroPainel), Label)
         If lbl Is Nothing Then Return
         Dim objeto
         ' The Tag holds the full text. Mouse leave truncates it again.
@@ -113,9 +112,9 @@ Partial Public Class frmELDALOR2
     ' Mouse Leave na Imagem
     Public Sub mouseLeavePbx(sender As Object, e As EventArgs)
         Dim pbx As PictureBox = CType(sender, PictureBox)
-        Dim indice1 = Replace(pbx.Name, "pbx", "")
+        Dim numeroPainel = Replace(pbx.Name, "pbx", "")
 
-        Dim lbl As Label = CType(pnlImagens.Controls.Item("lbl" & indice1), Label)
+        Dim lbl As Label = CType(pnlImagens.Controls.Item("lbl" & numeroPainel), Label)
 
         If lbl Is Nothing Then Return
 
@@ -203,7 +202,7 @@ Partial Public Class frmELDALOR2
 
                 ' Slot 10 lies outside the 1 to 5 range used by the photos, so the temporary name
                 ' cannot clash with a real slot file.
-                Dim nomeArquivoIndice1 As String = idEldalor2 & "_" & referenciaSelecionada & "_" & corSelecionada & "_" & "10.jpg"
+                Dim nomeArquivoTemporario As String = idEldalor2 & "_" & referenciaSelecionada & "_" & corSelecionada & "_" & "10.jpg"
                 Dim nomeArquivoDestino1 As String = idEldalor2 & "_" & referenciaSelecionada & "_" & corSelecionada & "_" & indice1 & ".jpg"
                 Dim nomeArquivoDestino2 As String = idEldalor2 & "_" & referenciaSelecionada & "_" & corSelecionada & "_" & indice2 & ".jpg"
 
@@ -230,7 +229,7 @@ Partial Public Class frmELDALOR2
                     ' name: indice1 goes to temp, indice2 goes to indice1, then temp goes to
                     ' indice2. Each later step undoes the earlier ones if it fails, so the folder
                     ' never holds two files for one slot.
-                    My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoDestino1, nomeArquivoIndice1)
+                    My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoDestino1, nomeArquivoTemporario)
                 Catch ex As Exception
                     isSuccess = False
                 End Try
@@ -241,18 +240,18 @@ Partial Public Class frmELDALOR2
                     Catch ex As Exception
                         ' Step two failed. The temp file goes back to the indice1 name, which
                         ' restores the starting state.
-                        My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoIndice1, nomeArquivoDestino1)
+                        My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoTemporario, nomeArquivoDestino1)
                         isSuccess = False
                     End Try
                 End If
 
                 If isSuccess Then
                     Try
-                        My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoIndice1, nomeArquivoDestino2)
+                        My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoTemporario, nomeArquivoDestino2)
                     Catch ex As Exception
                         ' Step three failed. Steps two and one are undone in reverse order.
                         My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoDestino1, nomeArquivoDestino2)
-                        My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoIndice1, nomeArquivoDestino1)
+                        My.Computer.FileSystem.RenameFile(cFTP.pastatemp & idEldalor2 & "\" & nomeArquivoTemporario, nomeArquivoDestino1)
                         isSuccess = False
                     End Try
                 End If
@@ -442,19 +441,19 @@ Partial Public Class frmELDALOR2
         Try
             Dim reader As StreamReader = New StreamReader(request.GetResponse().GetResponseStream())
             Dim linha As String = reader.ReadLine()
-            Dim objReader As New System.Collections.ArrayList
+            Dim listaArquivos As New System.Collections.ArrayList
             Do While Not linha Is Nothing
-                objReader.Add(linha)
+                listaArquivos.Add(linha)
                 linha = reader.ReadLine()
             Loop
             reader.Close()
 
             Dim cont As Integer = 1
 
-            For Each linhaTratada As Object In objReader
+            For Each linhaTratada As Object In listaArquivos
                 ' Linha tratada para peg,ar o último nome (only the first "<id>_" and "<id>/" go, so a
                 ' reference that ends in the id keeps it)
-                Dim nome2 As String = Replace(Replace(linhaTratada, idEldalor2 & "_", "", 1, 1), idEldalor2 & "/", "", 1, 1)
+                Dim nomeOficial As String = Replace(Replace(linhaTratada, idEldalor2 & "_", "", 1, 1), idEldalor2 & "/", "", 1, 1)
 
                 ' Stamp format is yyyyMMdd_HHmmss. Now is read separately for each part.
                 Dim horario As String = "" & Now.Year & Now.Month.ToString.PadLeft(2, "0") & Now.Day.ToString.PadLeft(2, "0") & "_" & Now.Hour.ToString.PadLeft(2, "0") & Now.Minute.ToString.PadLeft(2, "0") & Now.Second.ToString.PadLeft(2, "0")
@@ -465,7 +464,7 @@ Partial Public Class frmELDALOR2
                 ' Baixa a imagem do ftp local pra validar no ftp de produção
                 My.Computer.Network.DownloadFile(cFTP.ftp & cFTP.ftpFolder & linhaTratada, cFTP.pastatemp & linhaTratada, cFTP.ftpLogin, cFTP.ftpPass)
                 ' Sobe pra produção
-                My.Computer.Network.UploadFile(cFTP.pastatemp & linhaTratada, cFTP.ftp & cFTP.ftpFolderOficial & nome2, cFTP.ftpLogin, cFTP.ftpPass)
+                My.Computer.Network.UploadFile(cFTP.pastatemp & linhaTratada, cFTP.ftp & cFTP.ftpFolderOficial & nomeOficial, cFTP.ftpLogin, cFTP.ftpPass)
                 ' Sobe pra log
                 My.Computer.Network.UploadFile(cFTP.pastatemp & linhaTratada, cFTP.ftp & cFTP.ftpFolderLog & idEldalor2 & "/" & nome, cFTP.ftpLogin, cFTP.ftpPass)
                 cont += 1
