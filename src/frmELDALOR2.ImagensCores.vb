@@ -448,7 +448,6 @@ Partial Public Class frmELDALOR2
             Loop
             reader.Close()
 
-            Dim cont As Integer = 1
 
             For Each linhaTratada As Object In listaArquivos
                 ' Linha tratada para peg,ar o último nome (only the first "<id>_" and "<id>/" go, so a
@@ -467,7 +466,6 @@ Partial Public Class frmELDALOR2
                 My.Computer.Network.UploadFile(cFTP.pastatemp & linhaTratada, cFTP.ftp & cFTP.ftpFolderOficial & nomeOficial, cFTP.ftpLogin, cFTP.ftpPass)
                 ' Sobe pra log
                 My.Computer.Network.UploadFile(cFTP.pastatemp & linhaTratada, cFTP.ftp & cFTP.ftpFolderLog & idEldalor2 & "/" & nome, cFTP.ftpLogin, cFTP.ftpPass)
-                cont += 1
             Next
 
             ' se salvou o arquivo, retorna "verdadeiro" pra função

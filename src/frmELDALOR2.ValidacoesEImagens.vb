@@ -272,8 +272,6 @@ Partial Public Class frmELDALOR2
                 erroAtributo = True
             End If
         End If
-        Dim colunasativas As Integer = 0
-        Dim linhasInvalidas As Integer = 0
 
         For i As Integer = 0 To dtgSKUs.RowCount - 1
             ' Only 13 or 14 characters are accepted. A 12-character EAN fails here and again in
@@ -368,7 +366,6 @@ Partial Public Class frmELDALOR2
 
         Dim menuEscolhido As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
         Dim posicao As String = menuEscolhido.Owner.Name
-        Dim flagAlterou As Boolean = True
         Dim pbx As PictureBox = CType(TableLayoutPanel1.Controls("pbxImagem" & posicao), PictureBox)
 
         Dim perfilUsuario As String
