@@ -102,15 +102,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As String In cbxEldalor1.Items
             If itemCombo = cbxEldalor1.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If Not blnInvalido Then
+        If Not blnValido Then
             cbxEldalor1.SelectedItem = Nothing
             cbxEldalor1.Text = ""
         End If
@@ -123,15 +123,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As MeuItemData In cbxTipo.Items
             If itemCombo.Descricao = cbxTipo.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If blnInvalido = False Then
+        If blnValido = False Then
             cbxTipo.SelectedItem = Nothing
             cbxTipo.Text = ""
         End If
@@ -144,15 +144,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As MeuItemData In cbxCategoria.Items
             If itemCombo.Descricao = cbxCategoria.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If blnInvalido = False Then
+        If blnValido = False Then
             cbxCategoria.SelectedItem = Nothing
             cbxCategoria.Text = ""
         End If
@@ -165,15 +165,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As MeuItemData In cbxSubCategoria.Items
             If itemCombo.Descricao = cbxSubCategoria.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If blnInvalido = False Then
+        If blnValido = False Then
             cbxSubCategoria.SelectedItem = Nothing
             cbxSubCategoria.Text = ""
         End If
@@ -186,15 +186,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As MeuItemData In cbxColecao.Items
             If itemCombo.Descricao = cbxColecao.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If blnInvalido = False Then
+        If blnValido = False Then
             cbxColecao.SelectedItem = Nothing
             cbxColecao.Text = ""
         End If
@@ -212,15 +212,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As MeuItemData In sender.Items
             If itemCombo.Descricao = sender.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If blnInvalido = False Then
+        If blnValido = False Then
             sender.SelectedItem = Nothing
             sender.Text = ""
         End If
@@ -233,15 +233,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As MeuItemData In cbxDepartamento.Items
             If itemCombo.Descricao = cbxDepartamento.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If blnInvalido = False Then
+        If blnValido = False Then
             cbxDepartamento.SelectedItem = Nothing
             cbxDepartamento.Text = ""
         End If
@@ -254,15 +254,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As MeuItemData In cbxUnidade.Items
             If itemCombo.Descricao = cbxUnidade.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If blnInvalido = False Then
+        If blnValido = False Then
             cbxUnidade.SelectedItem = Nothing
             cbxUnidade.Text = ""
         End If
@@ -279,15 +279,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As String In cbxInfAdicional1.Items
             If itemCombo = cbxInfAdicional1.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If Not blnInvalido Then
+        If Not blnValido Then
             cbxInfAdicional1.SelectedItem = Nothing
             cbxInfAdicional1.Text = ""
         End If
@@ -300,15 +300,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As String In cbxInfAdicional2.Items
             If itemCombo = cbxInfAdicional2.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If Not blnInvalido Then
+        If Not blnValido Then
             cbxInfAdicional2.SelectedItem = Nothing
             cbxInfAdicional2.Text = ""
         End If
@@ -321,15 +321,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As String In cbxInfAdicional3.Items
             If itemCombo = cbxInfAdicional3.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If Not blnInvalido Then
+        If Not blnValido Then
             cbxInfAdicional3.SelectedItem = Nothing
             cbxInfAdicional3.Text = ""
         End If
@@ -342,15 +342,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As String In cbxInfAdicional4.Items
             If itemCombo = cbxInfAdicional4.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If Not blnInvalido Then
+        If Not blnValido Then
             cbxInfAdicional4.SelectedItem = Nothing
             cbxInfAdicional4.Text = ""
         End If
@@ -363,15 +363,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As String In cbxInfAdicional5.Items
             If itemCombo = cbxInfAdicional5.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If Not blnInvalido Then
+        If Not blnValido Then
             cbxInfAdicional5.SelectedItem = Nothing
             cbxInfAdicional5.Text = ""
         End If
@@ -384,15 +384,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As String In cbxInfAdicional6.Items
             If itemCombo = cbxInfAdicional6.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If Not blnInvalido Then
+        If Not blnValido Then
             cbxInfAdicional6.SelectedItem = Nothing
             cbxInfAdicional6.Text = ""
         End If
@@ -405,15 +405,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As String In cbxInfAdicional7.Items
             If itemCombo = cbxInfAdicional7.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If Not blnInvalido Then
+        If Not blnValido Then
             cbxInfAdicional7.SelectedItem = Nothing
             cbxInfAdicional7.Text = ""
         End If
@@ -426,15 +426,15 @@ Partial Public Class frmELDALOR2
             Exit Sub
         End If
 
-        Dim blnInvalido As Boolean = False
+        Dim blnValido As Boolean = False
 
         For Each itemCombo As String In cbxInfAdicional8.Items
             If itemCombo = cbxInfAdicional8.Text Then
-                blnInvalido = True
+                blnValido = True
             End If
         Next
 
-        If Not blnInvalido Then
+        If Not blnValido Then
             cbxInfAdicional8.SelectedItem = Nothing
             cbxInfAdicional8.Text = ""
         End If
