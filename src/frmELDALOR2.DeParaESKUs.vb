@@ -18,7 +18,7 @@ Partial Public Class frmELDALOR2
         ' Both dictionaries are shared by every block and cleared at its start, so values from one
         ' field never carry into the next.
         Dim listaCamposUpdate As Dictionary(Of String, String) = New Dictionary(Of String, String)
-        Dim strSql As String = "sim_fpa_de_para"
+        Dim tabela As String = "sim_fpa_de_para"
 
         Using conELDALOR As NpgsqlConnection = ConexaoDB.GetConnection()
             conELDALOR.Open()
@@ -36,9 +36,9 @@ Partial Public Class frmELDALOR2
                 Dim status As String
                 ' The first call passes False, and a non-empty status triggers a second call with
                 ' True.
-                status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, False)
+                status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, False)
                 If Not status = "" Then
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, True)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, True)
                 End If
             End If
 
@@ -50,9 +50,9 @@ Partial Public Class frmELDALOR2
                 listaCamposInsert.Add("de", cSQLString(UCase(txtSubCategoriaView.Text)))
                 listaCamposUpdate.Add("para", cSQLString(UCase(cbxSubCategoria.Text)))
                 Dim status As String
-                status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, False)
+                status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, False)
                 If Not status = "" Then
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, True)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, True)
                 End If
             End If
 
@@ -67,9 +67,9 @@ Partial Public Class frmELDALOR2
                 ' From TIPO onward, the call with True runs only when the first call throws. A
                 ' non-empty status is not retried in these blocks.
                 Try
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, False)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, False)
                 Catch ex As Exception
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, True)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, True)
                 End Try
 
             End If
@@ -83,9 +83,9 @@ Partial Public Class frmELDALOR2
                 listaCamposUpdate.Add("para", cSQLString(UCase(cbxColecao.Text)))
                 Dim status As String
                 Try
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, False)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, False)
                 Catch ex As Exception
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, True)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, True)
                 End Try
             End If
 
@@ -98,9 +98,9 @@ Partial Public Class frmELDALOR2
                 listaCamposUpdate.Add("para", cSQLString(UCase(cbxDepartamento.Text)))
                 Dim status As String
                 Try
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, False)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, False)
                 Catch ex As Exception
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, True)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, True)
                 End Try
             End If
 
@@ -113,9 +113,9 @@ Partial Public Class frmELDALOR2
                 listaCamposUpdate.Add("para", cSQLString(UCase(cbxUnidade.Text)))
                 Dim status As String
                 Try
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, False)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, False)
                 Catch ex As Exception
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, True)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, True)
                 End Try
             End If
 
@@ -128,9 +128,9 @@ Partial Public Class frmELDALOR2
                 listaCamposUpdate.Add("para", cSQLString(UCase(cbxDivisao.Text)))
                 Dim status As String
                 Try
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, False)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, False)
                 Catch ex As Exception
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, True)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, True)
                 End Try
             End If
 
@@ -143,9 +143,9 @@ Partial Public Class frmELDALOR2
                 listaCamposUpdate.Add("para", cSQLString(UCase(cbxFuncionalidade.Text)))
                 Dim status As String
                 Try
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, False)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, False)
                 Catch ex As Exception
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, True)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, True)
                 End Try
             End If
 
@@ -158,9 +158,9 @@ Partial Public Class frmELDALOR2
                 listaCamposUpdate.Add("para", cSQLString(UCase(cbxLinha.Text)))
                 Dim status As String
                 Try
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, False)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, False)
                 Catch ex As Exception
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, True)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, True)
                 End Try
             End If
 
@@ -173,9 +173,9 @@ Partial Public Class frmELDALOR2
                 listaCamposUpdate.Add("para", cSQLString(UCase(cbxGarantia.Text)))
                 Dim status As String
                 Try
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, False)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, False)
                 Catch ex As Exception
-                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, strSql, True)
+                    status = SalvarSql(conELDALOR, listaCamposInsert, listaCamposUpdate, tabela, True)
                 End Try
             End If
 
