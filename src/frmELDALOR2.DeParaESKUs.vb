@@ -211,7 +211,7 @@ Partial Public Class frmELDALOR2
         End Try
 
         Try
-            Dim sub_dirs As New ArrayList()
+            Dim arquivosFtp As New ArrayList()
             Dim ftpListDir As FtpWebRequest = FtpWebRequest.Create(cFTP.ftp & pastaAtual & idEldalor2 & "/")
             ftpListDir.Credentials = New NetworkCredential(cFTP.ftpLogin, cFTP.ftpPass)
             ftpListDir.Method = WebRequestMethods.Ftp.ListDirectory
@@ -221,7 +221,7 @@ Partial Public Class frmELDALOR2
             Dim linha As String = streamReader.ReadLine
 
             While (Not linha Is Nothing)
-                sub_dirs.Add(linha)
+                arquivosFtp.Add(linha)
                 linha = streamReader.ReadLine
             End While
             streamReader.Close()
@@ -230,7 +230,7 @@ Partial Public Class frmELDALOR2
             Dim arquivos As List(Of String) = New List(Of String)
 
             'apaga arquivos antigos
-            For Each x In sub_dirs
+            For Each x In arquivosFtp
                 ' Every name returned by ListDirectory is deleted, so the folder ends up holding
                 ' only the files uploaded below.
                 Dim ftpReq As FtpWebRequest = WebRequest.Create(cFTP.ftp & pastaAtual & idEldalor2 & "/" & x)
