@@ -18,13 +18,13 @@ Partial Public Class frmELDALOR2
                 ' The folder is listed once here, so the loops below work on this snapshot and
                 ' never see files renamed during the move.
                 Dim di As New IO.DirectoryInfo(cFTP.pastatemp & idEldalor2)
-                Dim diar1 As IO.FileInfo() = di.GetFiles()
-                Dim dra As IO.FileInfo
+                Dim arquivos As IO.FileInfo() = di.GetFiles()
+                Dim arquivo As IO.FileInfo
                 Dim possuiImgCorEditada As Boolean = False
 
-                For Each dra In diar1
+                For Each arquivo In arquivos
                     Dim nomeArquivoCorAnterior As String = "_" & corAnteriorEdicao.Descricao & "_" & "1"
-                    If dra.FullName Like "*" & nomeArquivoCorAnterior & "*" Then
+                    If arquivo.FullName Like "*" & nomeArquivoCorAnterior & "*" Then
                         possuiImgCorEditada = True
                     End If
                 Next
@@ -36,14 +36,14 @@ Partial Public Class frmELDALOR2
                 If confirmar = MsgBoxResult.Yes Then
                     For j As Integer = 1 To 5 'sku pode ter até 5 imagens
                         Dim padraoNomeImgCorAtual As String = "_" & corAnteriorEdicao.Descricao & "_" & j
-                        For Each dra In diar1
-                            If dra.FullName Like "*" & padraoNomeImgCorAtual & "*" Then
+                        For Each arquivo In arquivos
+                            If arquivo.FullName Like "*" & padraoNomeImgCorAtual & "*" Then
                                 Try
                                     ' File.Copy fails when the target name already exists. The
                                     ' catch then stops the whole move, and files already moved
                                     ' stay under the new colour.
-                                    File.Copy(dra.FullName, dra.FullName.Replace(corAnteriorEdicao.Descricao, corNovaEdicao.Descricao))
-                                    File.Delete(dra.FullName)
+                                    File.Copy(arquivo.FullName, arquivo.FullName.Replace(corAnteriorEdicao.Descricao, corNovaEdicao.Descricao))
+                                    File.Delete(arquivo.FullName)
                                 Catch ex As Exception
                                     MsgBox("Erro ao transferir imagens para a nova cor." & vbCrLf & vbCrLf & ex.Message)
                                     Exit Sub
