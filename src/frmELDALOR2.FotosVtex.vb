@@ -74,7 +74,7 @@ WHERE vitrine =2 AND vs.PRODUTO =" & idProduto
                             lCorFotos.Add(foto)
                         End If
                     Next
-                    Dim responseFTP As String
+                    Dim responseVTEX As String
 
                     If lCorFotos.Count > 0 Then
 
@@ -93,7 +93,7 @@ WHERE vitrine =2 AND vs.PRODUTO =" & idProduto
                         'Excluir todas as fotos antigas
                         Using response As HttpWebResponse = requestSKUListImage.GetResponse()
                             Using sr As New StreamReader(response.GetResponseStream())
-                                responseFTP = sr.ReadToEnd()
+                                responseVTEX = sr.ReadToEnd()
                             End Using
                         End Using
 
@@ -132,7 +132,7 @@ WHERE vitrine =2 AND vs.PRODUTO =" & idProduto
                             newStream.Write(data, 0, data.Length)
                             newStream.Close()
                             Using response As HttpWebResponse = requestSKUListImage.GetResponse()
-                                responseFTP = New StreamReader(response.GetResponseStream()).ReadToEnd()
+                                responseVTEX = New StreamReader(response.GetResponseStream()).ReadToEnd()
                             End Using
 
                         Next
