@@ -5,7 +5,7 @@ Partial Public Class frmELDALOR2
 
     Public Sub carregaInfAdicionaisCategoria(Optional ByVal isLoading As Boolean = False)
 
-        Dim moveuLayout As Boolean = False
+        Dim exibiuInfAdicional As Boolean = False
 
         ' Without a category the tab is hidden, and everything below is skipped because it sits
         ' inside the catId > 0 block.
@@ -15,8 +15,8 @@ Partial Public Class frmELDALOR2
             If TypeOf control Is Label Or TypeOf control Is ComboBox Then control.Visible = False
         Next
 
-        Dim cs As String
-        Dim sTemp As String
+        Dim textoCombo As String
+        Dim sUsaSubcategoria As String
         Dim sqlCat As String
         Dim categoria As Categorias
 
@@ -25,10 +25,10 @@ Partial Public Class frmELDALOR2
 
             If catId > 0 Then
 
-                ' sTemp holds "True" or "False" as text and is read back with CBool further down.
+                ' sUsaSubcategoria holds "True" or "False" as text and is read back with CBool further down.
                 ' It is True only when subcategory labels were found, and it chooses whether the
                 ' values come from the subcategory or the category table.
-                sTemp = CStr(True)
+                sUsaSubcategoria = CStr(True)
 
                 categoria = New Categorias With {
                     .category_id = catId,
@@ -41,19 +41,19 @@ Partial Public Class frmELDALOR2
                 Else
                     sqlCat = $"SELECT * FROM eldalor_inf_complementar_categoria 
                             WHERE category_id = {catId}"
-                    sTemp = CStr(False)
+                    sUsaSubcategoria = CStr(False)
                 End If
 
                 ' Each combo is reset to a single blank entry. On load the text already in the
                 ' combo is put back; otherwise it is cleared.
                 For Each combo As ComboBox In tpgInfAdicionaisCat.Controls.OfType(Of ComboBox)()
-                    cs = ""
-                    cs = If(combo.Text, "")
+                    textoCombo = ""
+                    textoCombo = If(combo.Text, "")
                     combo.Items.Clear()
                     combo.Items.Add("")
                     If isLoading Then
 
-                        combo.Text = cs
+                        combo.Text = textoCombo
                     Else
 
                         combo.Text = ""
@@ -135,19 +135,19 @@ Partial Public Class frmELDALOR2
                     Do While dr.Read
                         For Each objInfAdicional As InformacaoAdicional In listaObjInfAdicionais
                             ' mostraInfAdicional always returns True, so once any column has a
-                            ' label moveuLayout stays True. With several rows, a later row
+                            ' label exibiuInfAdicional stays True. With several rows, a later row
                             ' overwrites the label text of an earlier one.
                             If "" & dr(objInfAdicional.coluna) <> "" Then _
-                                    moveuLayout = mostraInfAdicional(objInfAdicional.lbl, objInfAdicional.cbx, "" & dr(objInfAdicional.coluna))
+                                    exibiuInfAdicional = mostraInfAdicional(objInfAdicional.lbl, objInfAdicional.cbx, "" & dr(objInfAdicional.coluna))
                         Next
                     Loop
                     dr.Close()
                 End Using
 
                 ' Fallback: when the subcategory row gives no labels, the category definition is
-                ' used instead. sTemp is then set to False, so the values below also come from the
+                ' used instead. sUsaSubcategoria is then set to False, so the values below also come from the
                 ' category table and the Tag keeps subcategory_id 0.
-                If Not moveuLayout And subId > 0 Then
+                If Not exibiuInfAdicional And subId > 0 Then
 
                     sqlCat = $"SELECT * FROM eldalor_inf_complementar_categoria 
                             WHERE category_id = {catId}"
@@ -156,12 +156,12 @@ Partial Public Class frmELDALOR2
                         Do While dr.Read
                             For Each objInfAdicional As InformacaoAdicional In listaObjInfAdicionais
                                 If "" & dr(objInfAdicional.coluna) <> "" Then _
-                                        moveuLayout = mostraInfAdicional(objInfAdicional.lbl, objInfAdicional.cbx, "" & dr(objInfAdicional.coluna))
+                                        exibiuInfAdicional = mostraInfAdicional(objInfAdicional.lbl, objInfAdicional.cbx, "" & dr(objInfAdicional.coluna))
                             Next
                         Loop
                         dr.Close()
                     End Using
-                    sTemp = CStr(False)
+                    sUsaSubcategoria = CStr(False)
 
                 End If
 
@@ -175,7 +175,7 @@ Partial Public Class frmELDALOR2
 
                 sqlCat = $"SELECT inf_complementar, valor FROM eldalor_inf_complementar_valores_categoria WHERE category_id = {catId}"
 
-                If CBool(sTemp) Then
+                If CBool(sUsaSubcategoria) Then
                     strSQL = $"Select name from subcategory Where id = {subId} and category_id = {catId}"
                     Using drX As IDataReader = getReader(conn, strSQL)
                         While drX.Read
@@ -225,7 +225,7 @@ Partial Public Class frmELDALOR2
                 ' If no column produced a label, the tab is removed again and the Tag still gets
                 ' ids 0/0. Readers of the Tag can therefore treat 0 as "no additional information
                 ' shown".
-                If Not moveuLayout Then
+                If Not exibiuInfAdicional Then
                     categoria.category_id = 0
                     categoria.subcategory_id = 0
                     TabControl1.TabPages.Remove(tpgInfAdicionaisCat)
