@@ -337,17 +337,13 @@ Partial Public Class frmELDALOR2
     ''' </summary>
     Function META_TITLE_CHUMBADO() As String
 
-        Dim texto As String = ""
-
         Dim opcao1 = cbxSubCategoria.Text.ToLower.Replace("-", " ")
         Dim opcao4 = cbxDepartamento.Text.ToLower.Replace("-", " ")
         Dim opcao5 = cbxDivisao.Text.ToLower.Replace("-", " ")
 
         Dim descricao = formataMaisculaInicioFrases(txtDescricao.Text.ToString.ToLower())
 
-        texto = String.Format("{0} {1} {2}  | {3} | Encontre no Galrovioshop!", opcao1, opcao4, opcao5, descricao)
-
-        Return texto
+        Return String.Format("{0} {1} {2}  | {3} | Encontre no Galrovioshop!", opcao1, opcao4, opcao5, descricao)
 
     End Function
 
@@ -355,8 +351,6 @@ Partial Public Class frmELDALOR2
     ''' Uses subcategory, department, division, type and functionality, all lowercased.
     ''' </summary>
     Function META_DESCRIPTION_CHUMBADO() As String
-
-        Dim result As String = ""
 
         Dim opcao1 = cbxCategoria.Text.Replace("-", " ")
         Dim opcao2 = cbxSubCategoria.Text.Replace("-", " ")
@@ -366,9 +360,7 @@ Partial Public Class frmELDALOR2
         Dim opcao6 = cbxColecao.Text.Replace("-", " ")
         Dim opcao7 = cbxFuncionalidade.Text.Replace("-", " ")
 
-        result = String.Format("Encontre as melhores ofertas em {0} {1} {2} no Galrovioshop | Compre {3} {4}  | Confira as promoções e pague em até 12X sem juros no cartão de crédito. Confira Nas Lojas Físicas e On-line!", opcao2.ToLower, opcao4.ToLower, opcao5.ToLower, opcao3.ToLower, opcao7.ToLower)
-
-        Return result
+        Return String.Format("Encontre as melhores ofertas em {0} {1} {2} no Galrovioshop | Compre {3} {4}  | Confira as promoções e pague em até 12X sem juros no cartão de crédito. Confira Nas Lojas Físicas e On-line!", opcao2.ToLower, opcao4.ToLower, opcao5.ToLower, opcao3.ToLower, opcao7.ToLower)
 
     End Function
 
