@@ -18,13 +18,13 @@ Partial Public Class frmELDALOR2
                 ' The folder is listed once here, so the loops below work on this snapshot and
                 ' never see files renamed during the move.
                 Dim di As New IO.DirectoryInfo(cFTP.pastatemp & idEldalor2)
-                Dim diar1 As IO.FileInfo() = di.GetFiles()
-                Dim dra As IO.FileInfo
+                Dim arquivos As IO.FileInfo() = di.GetFiles()
+                Dim arquivo As IO.FileInfo
                 Dim possuiImgCorEditada As Boolean = False
 
-                For Each dra In diar1
+                For Each arquivo In arquivos
                     Dim nomeArquivoCorAnterior As String = "_" & corAnteriorEdicao.Descricao & "_" & "1"
-                    If dra.FullName Like "*" & nomeArquivoCorAnterior & "*" Then
+                    If arquivo.FullName Like "*" & nomeArquivoCorAnterior & "*" Then
                         possuiImgCorEditada = True
                     End If
                 Next
@@ -36,14 +36,14 @@ Partial Public Class frmELDALOR2
                 If confirmar = MsgBoxResult.Yes Then
                     For j As Integer = 1 To 5 'sku pode ter até 5 imagens
                         Dim padraoNomeImgCorAtual As String = "_" & corAnteriorEdicao.Descricao & "_" & j
-                        For Each dra In diar1
-                            If dra.FullName Like "*" & padraoNomeImgCorAtual & "*" Then
+                        For Each arquivo In arquivos
+                            If arquivo.FullName Like "*" & padraoNomeImgCorAtual & "*" Then
                                 Try
                                     ' File.Copy fails when the target name already exists. The
                                     ' catch then stops the whole move, and files already moved
                                     ' stay under the new colour.
-                                    File.Copy(dra.FullName, dra.FullName.Replace(corAnteriorEdicao.Descricao, corNovaEdicao.Descricao))
-                                    File.Delete(dra.FullName)
+                                    File.Copy(arquivo.FullName, arquivo.FullName.Replace(corAnteriorEdicao.Descricao, corNovaEdicao.Descricao))
+                                    File.Delete(arquivo.FullName)
                                 Catch ex As Exception
                                     MsgBox("Erro ao transferir imagens para a nova cor." & vbCrLf & vbCrLf & ex.Message)
                                     Exit Sub
@@ -337,17 +337,13 @@ Partial Public Class frmELDALOR2
     ''' </summary>
     Function META_TITLE_CHUMBADO() As String
 
-        Dim texto As String = ""
-
         Dim opcao1 = cbxSubCategoria.Text.ToLower.Replace("-", " ")
         Dim opcao4 = cbxDepartamento.Text.ToLower.Replace("-", " ")
         Dim opcao5 = cbxDivisao.Text.ToLower.Replace("-", " ")
 
         Dim descricao = formataMaisculaInicioFrases(txtDescricao.Text.ToString.ToLower())
 
-        texto = String.Format("{0} {1} {2}  | {3} | Encontre no Galrovioshop!", opcao1, opcao4, opcao5, descricao)
-
-        Return texto
+        Return String.Format("{0} {1} {2}  | {3} | Encontre no Galrovioshop!", opcao1, opcao4, opcao5, descricao)
 
     End Function
 
@@ -355,8 +351,6 @@ Partial Public Class frmELDALOR2
     ''' Uses subcategory, department, division, type and functionality, all lowercased.
     ''' </summary>
     Function META_DESCRIPTION_CHUMBADO() As String
-
-        Dim result As String = ""
 
         Dim opcao1 = cbxCategoria.Text.Replace("-", " ")
         Dim opcao2 = cbxSubCategoria.Text.Replace("-", " ")
@@ -366,9 +360,7 @@ Partial Public Class frmELDALOR2
         Dim opcao6 = cbxColecao.Text.Replace("-", " ")
         Dim opcao7 = cbxFuncionalidade.Text.Replace("-", " ")
 
-        result = String.Format("Encontre as melhores ofertas em {0} {1} {2} no Galrovioshop | Compre {3} {4}  | Confira as promoções e pague em até 12X sem juros no cartão de crédito. Confira Nas Lojas Físicas e On-line!", opcao2.ToLower, opcao4.ToLower, opcao5.ToLower, opcao3.ToLower, opcao7.ToLower)
-
-        Return result
+        Return String.Format("Encontre as melhores ofertas em {0} {1} {2} no Galrovioshop | Compre {3} {4}  | Confira as promoções e pague em até 12X sem juros no cartão de crédito. Confira Nas Lojas Físicas e On-line!", opcao2.ToLower, opcao4.ToLower, opcao5.ToLower, opcao3.ToLower, opcao7.ToLower)
 
     End Function
 
