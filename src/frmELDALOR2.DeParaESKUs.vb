@@ -226,8 +226,6 @@ Partial Public Class frmELDALOR2
             End While
             streamReader.Close()
             'Exclui os arquivos da pasta - faz como nova prática para evitar que fica acumulando arquivos
-            ' Lista concreta com os arquivos
-            Dim arquivos As List(Of String) = New List(Of String)
 
             'apaga arquivos antigos
             For Each x In arquivosFtp
@@ -245,7 +243,6 @@ Partial Public Class frmELDALOR2
             Next
 
             'publica novas imagens no ftp
-            Dim n_imagens As Integer = 0
             Dim di As New IO.DirectoryInfo(cFTP.pastatemp & idEldalor2)
             Dim aryFi As IO.FileInfo() = di.GetFiles()
             Dim fi As IO.FileInfo
@@ -257,8 +254,6 @@ Partial Public Class frmELDALOR2
                 cmd.ExecuteNonQuery()
 
                 For Each fi In aryFi
-
-                    n_imagens += 1
 
                     Using fs As New FileStream(fi.FullName, FileMode.Open, FileAccess.Read)
                         ' Image.FromStream requires every file in the local folder to be a

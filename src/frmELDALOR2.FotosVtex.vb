@@ -182,12 +182,9 @@ WHERE vitrine =2 AND vs.PRODUTO =" & idProduto
         End While
         sr.Close()
 
-        Dim conta As Integer = 0
-
         ' listaCores must be filled before this call. A name must start with "reference_colour_"
         ' to be kept. A file that matches several colours is added once per colour.
         For Each cor As String In listaCores
-            conta += 1
             For Each foto As Object In lista
                 If foto Like referencia & "_" & cor & "_*" Then lImagensFTPOficial.Add(foto)
             Next

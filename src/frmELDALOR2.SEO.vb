@@ -224,10 +224,8 @@ Partial Public Class frmELDALOR2
         Dim keywordsSimple = wordsStr.Split(",")
 
         Dim bufferWords = ""
-        Dim limitCounter = 0
         For Each keywords In keywordsSimple
             bufferWords += String.Format("{0},", keywords.ToLower.Trim)
-            limitCounter += 1
         Next
 
         ' Manual keywords go first so Distinct keeps their order ahead of the generated ones.
@@ -308,18 +306,6 @@ Partial Public Class frmELDALOR2
     ''' </summary>
     Private Sub _gerarSEO()
 
-        Dim option1 = cbxCategoria.Text
-
-        Dim option2 = cbxSubCategoria.Text
-
-        Dim option3 = cbxTipo.Text
-
-        Dim option4 = cbxDepartamento.Text
-
-        Dim option5 = cbxDivisao.Text
-
-        Dim origem As String = cbxOrigem.Text
-
         txtPalavrasChave.Text = _GerarPalavrasChave()
         txtNomeComplementar.Text = META_TITLE_CHUMBADO()
         txtDescricaoProdutoAnuncio.Text = META_DESCRIPTION_CHUMBADO()
@@ -352,12 +338,10 @@ Partial Public Class frmELDALOR2
     ''' </summary>
     Function META_DESCRIPTION_CHUMBADO() As String
 
-        Dim opcao1 = cbxCategoria.Text.Replace("-", " ")
         Dim opcao2 = cbxSubCategoria.Text.Replace("-", " ")
         Dim opcao3 = cbxTipo.Text.Replace("-", " ")
         Dim opcao4 = cbxDepartamento.Text.Replace("-", " ")
         Dim opcao5 = cbxDivisao.Text.Replace("-", " ")
-        Dim opcao6 = cbxColecao.Text.Replace("-", " ")
         Dim opcao7 = cbxFuncionalidade.Text.Replace("-", " ")
 
         Return String.Format("Encontre as melhores ofertas em {0} {1} {2} no Galrovioshop | Compre {3} {4}  | Confira as promoções e pague em até 12X sem juros no cartão de crédito. Confira Nas Lojas Físicas e On-line!", opcao2.ToLower, opcao4.ToLower, opcao5.ToLower, opcao3.ToLower, opcao7.ToLower)
