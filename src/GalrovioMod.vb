@@ -583,6 +583,13 @@ Module GalrovioMod
 
     End Function
 
+    ''' <summary>
+    ''' The text with [, ? and # made literal for Like; * stays a wildcard.
+    ''' </summary>
+    Private Function literalLike(texto As String) As String
+        Return Replace(Replace(Replace(texto, "[", "[[]"), "?", "[?]"), "#", "[#]")
+    End Function
+
     Public Sub pesquisaDtg(dtg As DataGridView, texto As String)
         Dim achei As Boolean
 
@@ -592,7 +599,7 @@ Module GalrovioMod
 
             For y = 0 To dtg.ColumnCount - 1
                 Try
-                    If UCase(dtg(y, i).Value & "") Like UCase("*" & Replace(Replace(Replace(texto, "[", "[[]"), "?", "[?]"), "#", "[#]") & "*") Then
+                    If UCase(dtg(y, i).Value & "") Like UCase("*" & literalLike(texto) & "*") Then
                         achei = True
                     End If
                 Catch ex As Exception
@@ -949,7 +956,7 @@ Module GalrovioMod
         texto = InputBox("Digite o texto a ser filtrado.", "Informe o valor")
 
         For I As Integer = 0 To dtg.RowCount - 1
-            dtg.Rows(I).Visible = UCase(dtg(coluna, I).Value & "") Like "*" & UCase(Replace(Replace(Replace(texto, "[", "[[]"), "?", "[?]"), "#", "[#]")) & "*"
+            dtg.Rows(I).Visible = UCase(dtg(coluna, I).Value & "") Like "*" & UCase(literalLike(texto)) & "*"
         Next
     End Sub
 
